@@ -37,8 +37,12 @@ Public Class Calculation2D
         Return New Double() {D, M, S}
     End Function
 
+    ''' <summary>
+    ''' The unit vector of (X, Y); a vector of no length stays (0, 0).
+    ''' </summary>
     Public Function VectorToUnit(ByVal X As Double, ByVal Y As Double) As Double()
         Dim Lng As Double = Math.Sqrt(X * X + Y * Y)
+        If Lng = 0 Then Return New Double() {0, 0}
         Return New Double() {X / Lng, Y / Lng}
     End Function
 

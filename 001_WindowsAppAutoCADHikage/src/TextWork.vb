@@ -191,7 +191,7 @@ Public Class TextWork
             '中止
             Application.Exit()
         End If
-        Runtime.InteropServices.Marshal.ReleaseComObject(acadApp)
+        If Runtime.InteropServices.Marshal.IsComObject(acadApp) Then Runtime.InteropServices.Marshal.ReleaseComObject(acadApp)
     End Sub
 
 End Class

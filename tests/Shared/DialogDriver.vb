@@ -1,8 +1,9 @@
 ''' <summary>
 ''' Test helper: plays the user at the modal windows that the code under test opens (message boxes
 ''' and forms shown with ShowDialog), which nobody is there to close. A message box is answered with
-''' Answer and its text kept in Messages; a form is handed to the action given for its type, which
-''' fills it in and presses its button, and is closed if it is still open then. Each form seen is
+''' Answer (or its entry in Replies) and its text kept in Messages; a form is handed to the action
+''' given for its type, which fills it in and presses its button, and is cancelled if it is still
+''' open then. Each form seen is
 ''' named in Messages as "form:" and its type name. Works while the code under test waits in a
 ''' modal loop on the test's thread.
 ''' </summary>
@@ -14,6 +15,10 @@ Public Class DialogDriver
     Private ReadOnly Handled As New HashSet(Of Form)
     Public ReadOnly Messages As New List(Of String)
     Public Property Answer As DialogResult = DialogResult.Yes
+    ''' <summary>
+    ''' Answers for particular message texts, in place of Answer.
+    ''' </summary>
+    Public ReadOnly Replies As New Dictionary(Of String, DialogResult)
 
     Public Sub New()
         Tmr.Start()
@@ -29,14 +34,20 @@ Public Class DialogDriver
             Handled.Add(f)
             AddHandler f.FormClosed, AddressOf Form_Closed
             If f.GetType().Name = "MessageBoxForm" Then
-                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                f.DialogResult = Answer
+                Dim Text As String = CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                Messages.Add(Text)
+                f.DialogResult = If(Replies.ContainsKey(Text), Replies(Text), Answer)
             Else
                 Messages.Add("form:" & f.GetType().Name)
-                If Actions.ContainsKey(f.GetType()) Then Actions(f.GetType())(f)
-                If f.Visible Then f.DialogResult = DialogResult.Cancel
+                ' Run later, outside this tick, so that a window the action opens is answered too.
+                f.BeginInvoke(New MethodInvoker(Sub() Play(f)))
             End If
         Next
+    End Sub
+
+    Private Sub Play(ByVal f As Form)
+        If Actions.ContainsKey(f.GetType()) Then Actions(f.GetType())(f)
+        If f.Visible Then f.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub Form_Closed(sender As Object, e As FormClosedEventArgs)
