@@ -99,4 +99,15 @@ Public Module Hairetsu
     Public sFilePathJ2 As String = "jwc_temp.txt"
     Public sFilePathJ3 As String = "jwc_temp.txt"
     Public sArrayJ() As String
+
+    '----- ここから追加：ModelWork が TextWork に渡す値 -----
+    ''' <summary>
+    ''' One value per line of lnLst: the hour of the time-shadow diagram (8 for 8時) or the hours of
+    ''' the equal-time contour it belongs to.
+    ''' </summary>
+    Public siLnJikan() As Single
+    '図のラベル（"8時"、"2時間" など）とその位置(mm)
+    Public sLblTxt() As String
+    Public stLblPnt() As Point
+    '----- ここまで追加 -----
 End Module

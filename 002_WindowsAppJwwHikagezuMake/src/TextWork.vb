@@ -475,4 +475,151 @@ Public Class TextWork
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Rewrites the exchange file sFilePathJ in the pattern of 003's TextOut: the first header line
+    ''' is dropped and the rest kept up to the first "#"; then layer, line colour and text type from
+    ''' the changed settings (a type or colour of 0 keeps the one read in); then ModelWork's lines
+    ''' as bare "x1 y1 x2 y2" entries, with an "lc" entry for each hour when bLnTypeEach is set for
+    ''' the time-shadow diagram, and its labels as "ch" entries. iSpclPnt 2 writes the check points
+    ''' JdgPnt, each a small cross with its time SiteiJkn, instead. Text sizes are paper mm, divided
+    ''' by iScale for real offsets. A closing "#" ends the file.
+    ''' </summary>
+    Public Sub TextOut(ByVal iSpclPnt As Integer)
+        Dim iRw As Integer
+        Dim sLine As String
+        Dim sOut As New List(Of String)
+        Dim dTxW As Double = Hairetsu.siTxtTypeW / Hairetsu.iScale
+        Dim dTxH As Double = Hairetsu.siTxtTypeH / Hairetsu.iScale
+        Dim iLc As Integer
+        Dim iCn As Integer
+        Dim siJkn As Single = -1
+        Dim x As Double
+        Dim y As Double
+
+        'TXTﾃﾞｰﾀ読出し
+        Hairetsu.sArrayJ = System.IO.File.ReadAllLines(Hairetsu.sFilePathJ, System.Text.Encoding.Default)
+
+        '先頭行を除き、最初の # 行の前までを残す
+        For iRw = 1 To UBound(Hairetsu.sArrayJ)
+            sLine = Hairetsu.sArrayJ(iRw)
+            If Left(sLine, 1) = "#" Then Exit For
+            sOut.Add(sLine)
+        Next iRw
+
+        'レイヤ・線色・文字種
+        iLc = Hairetsu.iCngLnType
+        If iLc = 0 Then iLc = Hairetsu.iLnType
+        iCn = Hairetsu.iCngTxtType
+        If iCn = 0 Then iCn = Hairetsu.iTxtType
+        sOut.Add("lg" & Hairetsu.sCngLayerG)
+        sOut.Add("ly" & Hairetsu.sCngLayerY)
+        sOut.Add("lc" & iLc)
+        ' One digit only: type 10 is written as 0, as TextIn reads it.
+        sOut.Add("cn" & (iCn Mod 10))
+
+        If iSpclPnt = 2 Then
+            '指定点：小さな×印と日影時間
+            For iRw = 0 To UBound(Hairetsu.JdgPnt)
+                x = Hairetsu.JdgPnt(iRw).ptX
+                y = Hairetsu.JdgPnt(iRw).ptY
+                sOut.Add(Num(x - dTxH / 2) & " " & Num(y - dTxH / 2) & " " & Num(x + dTxH / 2) & " " & Num(y + dTxH / 2))
+                sOut.Add(Num(x - dTxH / 2) & " " & Num(y + dTxH / 2) & " " & Num(x + dTxH / 2) & " " & Num(y - dTxH / 2))
+                sOut.Add("ch " & Num(x + dTxW) & " " & Num(y + dTxH / 2) & " 1 0 " & Chr(34) & JknTxt(Hairetsu.SiteiJkn(iRw)))
+            Next iRw
+        Else
+            For iRw = 0 To UBound(Hairetsu.lnLst)
+                ' Line colour per hour 8 to 16 (iLnTypeEach(0 to 8)), time-shadow diagram only.
+                If Hairetsu.bLnTypeEach And Hairetsu.bJikanHikage And Hairetsu.siLnJikan(iRw) <> siJkn Then
+                    siJkn = Hairetsu.siLnJikan(iRw)
+                    If siJkn >= 8 And siJkn <= 16 Then sOut.Add("lc" & Hairetsu.iLnTypeEach(CInt(siJkn) - 8))
+                End If
+                With Hairetsu.lnLst(iRw)
+                    sOut.Add(Num(.stPoint.ptX) & " " & Num(.stPoint.ptY) & " " & Num(.enPoint.ptX) & " " & Num(.enPoint.ptY))
+                End With
+            Next iRw
+
+            For iRw = 0 To UBound(Hairetsu.sLblTxt)
+                x = Hairetsu.stLblPnt(iRw).ptX + dTxW / 2
+                y = Hairetsu.stLblPnt(iRw).ptY + dTxH / 2
+                sOut.Add("ch " & Num(x) & " " & Num(y) & " 1 0 " & Chr(34) & Hairetsu.sLblTxt(iRw))
+            Next iRw
+        End If
+
+        sOut.Add("#")
+        Hairetsu.sArrayJ = sOut.ToArray()
+
+        'TXTファイル書き込み
+        System.IO.File.WriteAllLines(Hairetsu.sFilePathJ, Hairetsu.sArrayJ, System.Text.Encoding.Default)
+
+    End Sub
+
+    ''' <summary>
+    ''' Draws the same lines and labels (iSpclPnt 2: the check points with their times) into the
+    ''' running AutoCAD, at their own drawing coordinates.
+    ''' </summary>
+    Public Sub ACadOut(ByVal iSpclPnt As Integer)
+        Dim oAutoCAD As AutoCAD.AcadApplication = Nothing
+        Dim TagName As AutoCAD.AcadModelSpace
+        Dim x2(2) As Double
+        Dim x3(2) As Double
+        Dim iRw As Integer
+        Dim x As Double
+        Dim y As Double
+        ' No setting gives a text height for AutoCAD, so it is this one constant in drawing units
+        ' (mm): 2.5 mm on paper at 1:100.
+        Const dTxtH As Double = 250
+
+        oAutoCAD = GetObject(, "AutoCAD.Application")
+        oAutoCAD.Visible = True
+        TagName = oAutoCAD.ActiveDocument.ModelSpace
+
+        If iSpclPnt = 2 Then
+            For iRw = 0 To UBound(Hairetsu.JdgPnt)
+                x = Hairetsu.JdgPnt(iRw).ptX
+                y = Hairetsu.JdgPnt(iRw).ptY
+                x2(0) = x - dTxtH / 2 : x2(1) = y - dTxtH / 2
+                x3(0) = x + dTxtH / 2 : x3(1) = y + dTxtH / 2
+                TagName.AddLine(x2, x3)
+                x2(1) = y + dTxtH / 2
+                x3(1) = y - dTxtH / 2
+                TagName.AddLine(x2, x3)
+                x2(0) = x + dTxtH : x2(1) = y + dTxtH / 2
+                TagName.AddText(JknTxt(Hairetsu.SiteiJkn(iRw)), x2, dTxtH)
+            Next iRw
+        Else
+            For iRw = 0 To UBound(Hairetsu.lnLst)
+                x2(0) = Hairetsu.lnLst(iRw).stPoint.ptX
+                x2(1) = Hairetsu.lnLst(iRw).stPoint.ptY
+                x3(0) = Hairetsu.lnLst(iRw).enPoint.ptX
+                x3(1) = Hairetsu.lnLst(iRw).enPoint.ptY
+                TagName.AddLine(x2, x3)
+            Next iRw
+            For iRw = 0 To UBound(Hairetsu.sLblTxt)
+                x2(0) = Hairetsu.stLblPnt(iRw).ptX + dTxtH / 2
+                x2(1) = Hairetsu.stLblPnt(iRw).ptY + dTxtH / 2
+                TagName.AddText(Hairetsu.sLblTxt(iRw), x2, dTxtH)
+            Next iRw
+        End If
+
+        TagName = Nothing
+        'オートキャド解放
+        If System.Runtime.InteropServices.Marshal.IsComObject(oAutoCAD) Then
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(oAutoCAD)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Hours as "2時間30分" (minutes rounded).
+    ''' </summary>
+    Private Function JknTxt(ByVal dJkn As Double) As String
+        Dim iMin As Integer = CInt(Math.Round(dJkn * 60))
+        Return (iMin \ 60) & "時間" & (iMin Mod 60) & "分"
+    End Function
+
+    '座標の文字列（0.001mm に丸める）
+    Private Function Num(ByVal v As Double) As String
+        Return Math.Round(v, 3).ToString(System.Globalization.CultureInfo.InvariantCulture)
+    End Function
 End Class
