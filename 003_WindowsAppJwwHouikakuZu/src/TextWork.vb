@@ -1216,7 +1216,7 @@ Public Class TextWork
         End If
 
         'オートキャド解放
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oAutoCAD)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oAutoCAD) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oAutoCAD)
 
         'Erase Or Reinitialize dynamic arrays
         ReDim Hairetsu.stLine(0)
