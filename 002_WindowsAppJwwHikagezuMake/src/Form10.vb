@@ -1,79 +1,19 @@
 ''' <summary>
-''' Settings for the point-time calculation (Form1.Button8 with OpnFlg 2): latitude, measuring
-''' plane, period and start/end hour (true solar time), kept as five lines in the sFilePathD6 file.
-''' Canselflg stays True unless OK ends the dialog, so closing the window cancels as the Cancel
-''' button does.
+''' Settings for the point-time calculation (Form1.Button8 with OpnFlg 2): the same as Form6, kept
+''' in the sFilePathD6 file.
 ''' </summary>
 Public Class Form10
-    Public Property ACADflg As Boolean = False
-    Public Property Canselflg As Boolean = False
+    Inherits Form6
 
-    Private Sub Form10_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Canselflg = True
-        If ACADflg Then
-            Label7.Text = "作図先：AutoCAD"
-        Else
-            Label7.Text = "作図先：JW_CAD"
-        End If
-        '前回の設定を取得
-        Hairetsu.sArrayD6 = IO.File.ReadAllLines(Hairetsu.sFilePathD6, System.Text.Encoding.Default)
-        ' Forces exactly five slots; a slot that the file leaves empty shows the current setting.
-        ReDim Preserve Hairetsu.sArrayD6(4)
-        If Hairetsu.sArrayD6(0) = "" Then Hairetsu.sArrayD6(0) = Hairetsu.siLatitud
-        If Hairetsu.sArrayD6(1) = "" Then Hairetsu.sArrayD6(1) = Hairetsu.siHlPln
-        If Hairetsu.sArrayD6(2) = "" Then Hairetsu.sArrayD6(2) = Hairetsu.sPeriod
-        If Hairetsu.sArrayD6(3) = "" Then Hairetsu.sArrayD6(3) = Hairetsu.iStrtTm
-        If Hairetsu.sArrayD6(4) = "" Then Hairetsu.sArrayD6(4) = Hairetsu.iEndTm
-        '初期値表示
-        TextBox1.Text = Hairetsu.sArrayD6(0)
-        TextBox2.Text = Hairetsu.sArrayD6(1)
-        ' A value that is not in a list leaves that list unselected.
-        ComboBox1.SelectedIndex = ComboBox1.Items.IndexOf(Hairetsu.sArrayD6(2))
-        ComboBox2.SelectedIndex = ComboBox2.Items.IndexOf(Hairetsu.sArrayD6(3))
-        ComboBox3.SelectedIndex = ComboBox3.Items.IndexOf(Hairetsu.sArrayD6(4))
+    Public Sub New()
+        MyBase.New()
+        Me.Name = "Form10"
+        Me.Text = "指定点時間計算の設定"
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim d As Double
-        ' Val reads only the leading number, so the text must be numeric as a whole (an empty box
-        ' is not). A value that is not taken keeps the current setting.
-        d = Val(TextBox1.Text)
-        If Not IsNumeric(TextBox1.Text) Or d < 20 Or d > 46 Then
-            MessageBox.Show("緯度は現在の設定（" & Hairetsu.siLatitud & "°）とします。", "注意")
-        Else
-            Hairetsu.siLatitud = d
-        End If
-        d = Val(TextBox2.Text)
-        If Not IsNumeric(TextBox2.Text) Or d < 0 Then
-            MessageBox.Show("測定面の高さは現在の設定（" & Hairetsu.siHlPln & "m）とします。", "注意")
-        Else
-            Hairetsu.siHlPln = d
-        End If
-        If ComboBox1.SelectedIndex = -1 Then
-            MessageBox.Show("時期は現在の設定（" & Hairetsu.sPeriod & "）とします。", "注意")
-        Else
-            Hairetsu.sPeriod = ComboBox1.Text
-        End If
-        If ComboBox2.SelectedIndex = -1 Or ComboBox3.SelectedIndex = -1 OrElse Val(ComboBox2.Text) >= Val(ComboBox3.Text) Then
-            MessageBox.Show("時刻は現在の設定（" & Hairetsu.iStrtTm & "時～" & Hairetsu.iEndTm & "時）とします。", "注意")
-        Else
-            Hairetsu.iStrtTm = Val(ComboBox2.Text)
-            Hairetsu.iEndTm = Val(ComboBox3.Text)
-        End If
-
-        ' The settings in force are saved, so the next Load shows them.
-        Hairetsu.sArrayD6 = {Hairetsu.siLatitud, Hairetsu.siHlPln, Hairetsu.sPeriod, Hairetsu.iStrtTm, Hairetsu.iEndTm}
-        IO.File.WriteAllLines(Hairetsu.sFilePathD6, Hairetsu.sArrayD6, System.Text.Encoding.Default)
-        Canselflg = False
-        Me.Close()
-    End Sub
-
-    'キャンセル
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        If MessageBox.Show("作業を中止します。宜しいですか?", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) _
-                  = Windows.Forms.DialogResult.Yes Then
-            Canselflg = True
-            Me.Close()
-        End If
-    End Sub
+    Protected Overrides ReadOnly Property sFilePathSet As String
+        Get
+            Return Hairetsu.sFilePathD6
+        End Get
+    End Property
 End Class

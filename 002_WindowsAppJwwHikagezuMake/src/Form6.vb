@@ -1,11 +1,18 @@
 ''' <summary>
 ''' Time settings for the diagrams: latitude, measuring plane, period and start/end hour (true
-''' solar time), kept as five lines in the sFilePathD3 file. Canselflg stays True unless OK ends
-''' the dialog, so closing the window cancels as the Cancel button does.
+''' solar time), kept as five lines in the sFilePathD3 file (Form10, the same for the point-time
+''' calculation, keeps them in sFilePathD6). Canselflg stays True unless OK ends the dialog, so
+''' closing the window cancels as the Cancel button does.
 ''' </summary>
 Public Class Form6
     Public Property ACADflg As Boolean = False
     Public Property Canselflg As Boolean = False
+
+    Protected Overridable ReadOnly Property sFilePathSet As String
+        Get
+            Return Hairetsu.sFilePathD3
+        End Get
+    End Property
 
     Private Sub Form6_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Canselflg = True
@@ -15,21 +22,21 @@ Public Class Form6
             Label7.Text = "作図先：JW_CAD"
         End If
         '前回の設定を取得
-        Hairetsu.sArrayD3 = IO.File.ReadAllLines(Hairetsu.sFilePathD3, System.Text.Encoding.Default)
+        Dim sArray() As String = IO.File.ReadAllLines(sFilePathSet, System.Text.Encoding.Default)
         ' Forces exactly five slots; a slot that the file leaves empty shows the current setting.
-        ReDim Preserve Hairetsu.sArrayD3(4)
-        If Hairetsu.sArrayD3(0) = "" Then Hairetsu.sArrayD3(0) = Hairetsu.siLatitud
-        If Hairetsu.sArrayD3(1) = "" Then Hairetsu.sArrayD3(1) = Hairetsu.siHlPln
-        If Hairetsu.sArrayD3(2) = "" Then Hairetsu.sArrayD3(2) = Hairetsu.sPeriod
-        If Hairetsu.sArrayD3(3) = "" Then Hairetsu.sArrayD3(3) = Hairetsu.iStrtTm
-        If Hairetsu.sArrayD3(4) = "" Then Hairetsu.sArrayD3(4) = Hairetsu.iEndTm
+        ReDim Preserve sArray(4)
+        If sArray(0) = "" Then sArray(0) = Hairetsu.siLatitud
+        If sArray(1) = "" Then sArray(1) = Hairetsu.siHlPln
+        If sArray(2) = "" Then sArray(2) = Hairetsu.sPeriod
+        If sArray(3) = "" Then sArray(3) = Hairetsu.iStrtTm
+        If sArray(4) = "" Then sArray(4) = Hairetsu.iEndTm
         '初期値表示
-        TextBox1.Text = Hairetsu.sArrayD3(0)
-        TextBox2.Text = Hairetsu.sArrayD3(1)
+        TextBox1.Text = sArray(0)
+        TextBox2.Text = sArray(1)
         ' A value that is not in a list leaves that list unselected.
-        ComboBox1.SelectedIndex = ComboBox1.Items.IndexOf(Hairetsu.sArrayD3(2))
-        ComboBox2.SelectedIndex = ComboBox2.Items.IndexOf(Hairetsu.sArrayD3(3))
-        ComboBox3.SelectedIndex = ComboBox3.Items.IndexOf(Hairetsu.sArrayD3(4))
+        ComboBox1.SelectedIndex = ComboBox1.Items.IndexOf(sArray(2))
+        ComboBox2.SelectedIndex = ComboBox2.Items.IndexOf(sArray(3))
+        ComboBox3.SelectedIndex = ComboBox3.Items.IndexOf(sArray(4))
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -61,8 +68,8 @@ Public Class Form6
         End If
 
         ' The settings in force are saved, so the next Load shows them.
-        Hairetsu.sArrayD3 = {Hairetsu.siLatitud, Hairetsu.siHlPln, Hairetsu.sPeriod, Hairetsu.iStrtTm, Hairetsu.iEndTm}
-        IO.File.WriteAllLines(Hairetsu.sFilePathD3, Hairetsu.sArrayD3, System.Text.Encoding.Default)
+        Dim sArray() As String = {Hairetsu.siLatitud, Hairetsu.siHlPln, Hairetsu.sPeriod, Hairetsu.iStrtTm, Hairetsu.iEndTm}
+        IO.File.WriteAllLines(sFilePathSet, sArray, System.Text.Encoding.Default)
         Canselflg = False
         Me.Close()
     End Sub

@@ -83,10 +83,8 @@ Public Module Hairetsu
     Public sFilePathD6 As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\Things\Hikage\DATA6.ini"
     Public sArrayD() As String
     Public sArrayD2() As String
-    Public sArrayD3() As String
     Public sArrayD4() As String
     Public sArrayD5() As String
-    Public sArrayD6() As String
 
     Public sFilePathL As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\Things\Hikage\LicenseKey.ini"
     Public sFilePathF As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\Things\Hikage\Frequency.ini"
