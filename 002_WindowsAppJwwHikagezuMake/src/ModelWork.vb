@@ -312,7 +312,8 @@ Public Class ModelWork
     ''' <summary>
     ''' Equal-time diagram on RegionMake's grid: the hours in shadow of every node (as
     ''' SiteijikanMake counts them), then contour lines at the siTouJikan hours by marching squares,
-    ''' each hour labelled (e.g. "2時間") at its northernmost piece.
+    ''' leaving out pieces along the building outline or the zoning boundary (JdgDrawLine), each
+    ''' hour labelled (e.g. "2時間") at its northernmost piece.
     ''' </summary>
     Public Sub ToujikanMake()
         Dim dTm(iGrdNX, iGrdNY) As Double
@@ -374,6 +375,8 @@ Public Class ModelWork
             For c = 0 To iGrdNX - 1
                 For r = 0 To iGrdNY - 1
                     For Each P As Line In CellLine(dTm, c, r, siLv)
+                        '建物の外形・用途境界に沿う線は描かない
+                        If Not JdgDrawLine(LnTrim(P)) Then Continue For
                         Lns.Add(P)
                         Jkn.Add(siLv)
                         Dim Q As Point

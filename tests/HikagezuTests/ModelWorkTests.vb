@@ -154,6 +154,8 @@ Public Class ModelWorkTests
             Dim x As Double = (P.stPoint.ptX + P.enPoint.ptX) / 2
             Dim y As Double = (P.stPoint.ptY + P.enPoint.ptY) / 2
             Xunit.Assert.True(y > 4500)
+            ' the step from the footprint's hours to the outside is no contour (JdgDrawLine)
+            Xunit.Assert.False(y < 5000 And x > 10500 And x < 19500)
             If x < 9000 Or x > 21000 Or y > 16000 Then
                 Xunit.Assert.InRange(Mw.SiteijikanMake(x, y), WindowsAppJwwHikagezuMake.Hairetsu.siLnJikan(i) - 0.25, WindowsAppJwwHikagezuMake.Hairetsu.siLnJikan(i) + 0.25)
             End If
