@@ -7,6 +7,7 @@
 '   TEXT x y height rotation linetype text
 '   PICK x y                              (the user's next click, used up by GetPoint)
 '   LTYPE name                            (a linetype loaded into the drawing)
+' Other lines (such as a "#" comment) are kept as they are and mean nothing.
 ' SelectOnScreen selects every entity of the drawing; additions are written back at once.
 Imports System.Globalization
 Imports System.IO
