@@ -50,6 +50,19 @@ Namespace Global.WindowsAppJwwHikagezuMake.Tests
         End Function
 
         ''' <summary>
+        ''' The clockwise corners and their heights stand as closed volume 1.
+        ''' </summary>
+        Private Sub AssertCwVolume(ByVal f As Form1)
+            Xunit.Assert.Equal({"Vol.1"}, f.ListBox2.Items.Cast(Of String)())
+            Xunit.Assert.Equal(1, Hairetsu.iClsdVol(0))
+            For j As Integer = 0 To 3
+                Xunit.Assert.Equal(Cw(j, 0), Hairetsu.stVolPnt(0, j).ptX)
+                Xunit.Assert.Equal(Cw(j, 1), Hairetsu.stVolPnt(0, j).ptY)
+                Xunit.Assert.Equal(Heights(j), Hairetsu.dHght(0, j))
+            Next
+        End Sub
+
+        ''' <summary>
         ''' Each corner as the user enters it: a click at its pixel, the height, Input (Button1).
         ''' </summary>
         Private Sub Enter(ByVal f As Form1, ByVal Pts(,) As Double)
@@ -71,13 +84,7 @@ Namespace Global.WindowsAppJwwHikagezuMake.Tests
                 f.Button4.PerformClick()
 
                 Xunit.Assert.Empty(d.Messages)
-                Xunit.Assert.Equal({"Vol.1"}, f.ListBox2.Items.Cast(Of String)())
-                Xunit.Assert.Equal(1, Hairetsu.iClsdVol(0))
-                For j As Integer = 0 To 3
-                    Xunit.Assert.Equal(Cw(j, 0), Hairetsu.stVolPnt(0, j).ptX)
-                    Xunit.Assert.Equal(Cw(j, 1), Hairetsu.stVolPnt(0, j).ptY)
-                    Xunit.Assert.Equal(Heights(j), Hairetsu.dHght(0, j))
-                Next
+                AssertCwVolume(f)
                 ' The closing copy of corner 0.
                 Xunit.Assert.Equal(10000.0, Hairetsu.stVolPnt(0, 4).ptX)
                 Xunit.Assert.Equal(15000.0, Hairetsu.stVolPnt(0, 4).ptY)
@@ -178,13 +185,7 @@ Namespace Global.WindowsAppJwwHikagezuMake.Tests
 
                 f = Open(False)
                 f.Button7.PerformClick()
-                Xunit.Assert.Equal({"Vol.1"}, f.ListBox2.Items.Cast(Of String)())
-                Xunit.Assert.Equal(1, Hairetsu.iClsdVol(0))
-                For j As Integer = 0 To 3
-                    Xunit.Assert.Equal(Cw(j, 0), Hairetsu.stVolPnt(0, j).ptX)
-                    Xunit.Assert.Equal(Cw(j, 1), Hairetsu.stVolPnt(0, j).ptY)
-                    Xunit.Assert.Equal(Heights(j), Hairetsu.dHght(0, j))
-                Next
+                AssertCwVolume(f)
                 f.Close()
             End Using
         End Sub
