@@ -311,9 +311,10 @@ Public Class ModelWork
 
     ''' <summary>
     ''' Equal-time diagram on RegionMake's grid: the hours in shadow of every node (as
-    ''' SiteijikanMake counts them), then contour lines at the siTouJikan hours by marching squares,
-    ''' leaving out pieces along the building outline or the zoning boundary (JdgDrawLine), each
-    ''' hour labelled (e.g. "2時間") at its northernmost piece.
+    ''' SiteijikanMake counts them; a node in a footprint takes those of the ground round it), then
+    ''' contour lines at the siTouJikan hours by marching squares, leaving out pieces in a footprint
+    ''' or along the building outline or the zoning boundary (JdgDrawLine), each hour labelled
+    ''' (e.g. "2時間") at its northernmost piece.
     ''' </summary>
     Public Sub ToujikanMake()
         Dim dTm(iGrdNX, iGrdNY) As Double
@@ -331,6 +332,9 @@ Public Class ModelWork
         Dim c2 As Integer
         Dim y As Double
         Dim dWght As Double
+        Dim Bss As List(Of Line()) = BasePoly()
+        Dim Ins As New List(Of Integer())
+        Dim bIn(iGrdNX, iGrdNY) As Boolean
 
         For k = 0 To iStpMax
             If Not bSunUp(k) Then Continue For
@@ -365,8 +369,42 @@ Public Class ModelWork
         For c = 0 To iGrdNX
             For r = 0 To iGrdNY
                 dTm(c, r) = dTm(c, r) / iSpHr
+                If InShdw(Bss, dGrdX0 + c * iPtch, dGrdY0 + r * iPtch) Then Ins.Add({c, r})
             Next
         Next
+
+        ' A node on or in a footprint is in shadow all period, but no ground: from the walls
+        ' inwards it takes the mean of its neighbours outside, so that no contour runs between the
+        ' footprint and the ground round it (as across a corner that the sun reaches all period).
+        For Each N As Integer() In Ins
+            bIn(N(0), N(1)) = True
+        Next
+        Do
+            Dim Fld As New List(Of Integer())
+            Dim dFld As New List(Of Double)
+            For Each N As Integer() In Ins
+                Dim dSum As Double = 0
+                Dim iCnt As Integer = 0
+                For Each D As Integer() In {New Integer() {-1, 0}, New Integer() {1, 0}, New Integer() {0, -1}, New Integer() {0, 1}}
+                    c = N(0) + D(0)
+                    r = N(1) + D(1)
+                    If c >= 0 And c <= iGrdNX And r >= 0 And r <= iGrdNY AndAlso Not bIn(c, r) Then
+                        dSum = dSum + dTm(c, r)
+                        iCnt = iCnt + 1
+                    End If
+                Next
+                If iCnt > 0 Then
+                    Fld.Add(N)
+                    dFld.Add(dSum / iCnt)
+                End If
+            Next
+            If Fld.Count = 0 Then Exit Do
+            For m = 0 To Fld.Count - 1
+                dTm(Fld(m)(0), Fld(m)(1)) = dFld(m)
+                bIn(Fld(m)(0), Fld(m)(1)) = False
+            Next
+            Ins.RemoveAll(Function(N) Not bIn(N(0), N(1)))
+        Loop
 
         For Each siLv As Single In Hairetsu.siTouJikan
             Dim bTip As Boolean = False
@@ -375,13 +413,13 @@ Public Class ModelWork
             For c = 0 To iGrdNX - 1
                 For r = 0 To iGrdNY - 1
                     For Each P As Line In CellLine(dTm, c, r, siLv)
-                        '建物の外形・用途境界に沿う線は描かない
-                        If Not JdgDrawLine(LnTrim(P)) Then Continue For
-                        Lns.Add(P)
-                        Jkn.Add(siLv)
                         Dim Q As Point
                         Q.ptX = (P.stPoint.ptX + P.enPoint.ptX) / 2
                         Q.ptY = (P.stPoint.ptY + P.enPoint.ptY) / 2
+                        '建物の中、建物の外形・用途境界に沿う線は描かない
+                        If InShdw(Bss, Q.ptX, Q.ptY) OrElse Not JdgDrawLine(LnTrim(P)) Then Continue For
+                        Lns.Add(P)
+                        Jkn.Add(siLv)
                         If Not bTip Or Q.ptX * dNrthX + Q.ptY * dNrthY > dTip Then
                             dTip = Q.ptX * dNrthX + Q.ptY * dNrthY
                             Tip = Q
@@ -458,6 +496,28 @@ Public Class ModelWork
             For j = 0 To n - 1
                 Plys.Add(PolyLine({Bs(j), Bs((j + 1) Mod n), Tp((j + 1) Mod n), Tp(j)}))
             Next
+        Next
+        Return Plys
+
+    End Function
+
+    ''' <summary>
+    ''' Footprints of the closed volumes that rise above the measuring plane, as ShdwPoly takes them.
+    ''' </summary>
+    Private Function BasePoly() As List(Of Line())
+        Dim Plys As New List(Of Line())
+        Dim i As Integer
+        Dim j As Integer
+
+        For i = 0 To Math.Min(UBound(iClsdVol), stVolPnt.GetLength(0) - 1)
+            If iClsdVol(i) <> 1 Or CrnrCnt(i) < 2 Then Continue For
+            Dim Bs(CrnrCnt(i) - 1) As Point
+            Dim bUp As Boolean = False
+            For j = 0 To UBound(Bs)
+                Bs(j) = stVolPnt(i, j)
+                If dHght(i, j) > Hairetsu.siHlPln Then bUp = True
+            Next
+            If bUp Then Plys.Add(PolyLine(Bs))
         Next
         Return Plys
 

@@ -147,18 +147,27 @@ Public Class ModelWorkTests
             Xunit.Assert.True(Lbl(Out, h & "時間")(1) > 15000)
         Next
         Xunit.Assert.Equal(WindowsAppJwwHikagezuMake.Hairetsu.lnLst.Length, Segs(Out).Count)
-        ' away from the walls (where the hours jump), each contour runs where the point-time count
-        ' gives its hours; nothing lies south of the building
+        ' each contour runs where the point-time count gives its hours: away from the walls (where
+        ' the hours jump) at its middle, and everywhere between the hours up to one pitch either
+        ' side of it outside the building, so none cuts a corner that the sun reaches all day
         For i As Integer = 0 To WindowsAppJwwHikagezuMake.Hairetsu.lnLst.Length - 1
             Dim P As WindowsAppJwwHikagezuMake.Hairetsu.Line = WindowsAppJwwHikagezuMake.Hairetsu.lnLst(i)
             Dim x As Double = (P.stPoint.ptX + P.enPoint.ptX) / 2
             Dim y As Double = (P.stPoint.ptY + P.enPoint.ptY) / 2
-            Xunit.Assert.True(y > 4500)
+            Dim Lv As Single = WindowsAppJwwHikagezuMake.Hairetsu.siLnJikan(i)
             ' the step from the footprint's hours to the outside is no contour (JdgDrawLine)
             Xunit.Assert.False(y < 5000 And x > 10500 And x < 19500)
             If x < 9000 Or x > 21000 Or y > 16000 Then
-                Xunit.Assert.InRange(Mw.SiteijikanMake(x, y), WindowsAppJwwHikagezuMake.Hairetsu.siLnJikan(i) - 0.25, WindowsAppJwwHikagezuMake.Hairetsu.siLnJikan(i) + 0.25)
+                Xunit.Assert.InRange(Mw.SiteijikanMake(x, y), Lv - 0.25, Lv + 0.25)
             End If
+            Dim dL As Double = Math.Sqrt((P.enPoint.ptX - P.stPoint.ptX) ^ 2 + (P.enPoint.ptY - P.stPoint.ptY) ^ 2)
+            Dim Hs As New List(Of Double)
+            For Each d As Double In {-500, -250, 250, 500}
+                Dim px As Double = x - (P.enPoint.ptY - P.stPoint.ptY) / dL * d
+                Dim py As Double = y + (P.enPoint.ptX - P.stPoint.ptX) / dL * d
+                If px < 10000 Or px > 20000 Or py < 5000 Or py > 15000 Then Hs.Add(Mw.SiteijikanMake(px, py))
+            Next
+            Xunit.Assert.InRange(Lv, Hs.Min(), Hs.Max())
         Next
     End Sub
 
