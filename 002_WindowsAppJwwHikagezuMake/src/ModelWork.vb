@@ -369,16 +369,14 @@ Public Class ModelWork
         For c = 0 To iGrdNX
             For r = 0 To iGrdNY
                 dTm(c, r) = dTm(c, r) / iSpHr
-                If InShdw(Bss, dGrdX0 + c * iPtch, dGrdY0 + r * iPtch) Then Ins.Add({c, r})
+                bIn(c, r) = InShdw(Bss, dGrdX0 + c * iPtch, dGrdY0 + r * iPtch)
+                If bIn(c, r) Then Ins.Add({c, r})
             Next
         Next
 
         ' A node on or in a footprint is in shadow all period, but no ground: from the walls
         ' inwards it takes the mean of its neighbours outside, so that no contour runs between the
         ' footprint and the ground round it (as across a corner that the sun reaches all period).
-        For Each N As Integer() In Ins
-            bIn(N(0), N(1)) = True
-        Next
         Do
             Dim Fld As New List(Of Integer())
             Dim dFld As New List(Of Double)
