@@ -211,6 +211,7 @@ Public Class Form1
         If frmDialog3.BtnFlg = 1 Then
             frmDialog9.Show()
             NewTextWork.GetMain()  '計算結果データを得る
+            frmDialog9.Close()
             ' stLine stays Nothing when nothing was produced, and then no result dialog is shown.
             If Hairetsu.stLine IsNot Nothing Then
                 ' Setting exactly one of the three Form8 flags to 1 selects what it builds; here
@@ -218,7 +219,6 @@ Public Class Form1
                 frmDialog8.HikagezuFlg = 1
                 frmDialog8.SiteitenFlg = 0
                 frmDialog8.ShohyoFlg = 0
-                frmDialog9.Close()
                 AppActivate(P_id)
                 Me.Activate()
                 frmDialog8.ShowDialog()
@@ -336,12 +336,12 @@ Public Class Form1
             If frmDialog3.BtnFlg = 1 Then
                 frmDialog9.Show()
                 NewTextWork.GetMain()  '計算結果データを得る
+                frmDialog9.Close()
                 If Hairetsu.stLine IsNot Nothing Then
                     ' Same flow as the shadow diagram, but Form8 is set to point-time mode.
                     frmDialog8.SiteitenFlg = 1
                     frmDialog8.ShohyoFlg = 0
                     frmDialog8.HikagezuFlg = 0
-                    frmDialog9.Close()
                     AppActivate(P_id)
                     Me.Activate()
                     frmDialog8.ShowDialog()

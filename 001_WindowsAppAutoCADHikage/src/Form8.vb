@@ -507,6 +507,7 @@ Public Class Form8
         ' as they are.
         ReDim OldPnt(1)
         NthFlg = 0
+        PntCnt = 0
         stNorth.stPoint.ptX = 0
         stNorth.stPoint.ptY = 0
         stNorth.enPoint.ptX = 0
@@ -627,7 +628,7 @@ Public Class Form8
         sArrayD10 = IO.File.ReadAllLines(sFilePathD10, System.Text.Encoding.Default)
         ' Pads the array so index 0 exists even when the file has no lines. A blank or missing
         ' first line is treated as no saved data.
-        ReDim Preserve sArrayD10(100)
+        ReDim Preserve sArrayD10(Math.Max(UBound(sArrayD10), 100))
         If sArrayD10(0) = "" Then
             MessageBox.Show("直前のデータが無いため指定点を再現できません。",
                                      "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)

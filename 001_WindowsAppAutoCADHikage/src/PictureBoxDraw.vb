@@ -515,6 +515,7 @@ Public Class PictureBoxDraw
 
         End If
         g.Dispose()
+        If MyPictureBox.Image IsNot Nothing Then MyPictureBox.Image.Dispose()
         MyPictureBox.Image = MyBitmap
 
     End Sub

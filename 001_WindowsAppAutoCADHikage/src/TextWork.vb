@@ -155,6 +155,7 @@ Public Class TextWork
             If stPt(0) = 0# And stPt(1) = 0# Or enPt(0) = 0# And enPt(1) = 0# Then
                 MessageBox.Show("真北を特定できる線がありません。" & vbCrLf & "また、原点（0,0）は入力できません。" & vbCrLf & "作業を中止します。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Application.Exit()
+                Exit Sub
             Else
                 '表示するぞビッグニュー！！
                 AppActivate(P_id)

@@ -138,8 +138,34 @@ Public Class AutoCADHikageTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' A click on Form8's picture at the pixel of this drawing point.
+    ''' </summary>
+    Private Shared Sub ClickAt(ByVal f As Form8, ByVal x As Double, ByVal y As Double)
+        Dim px, py As Double
+        Dim pd As PictureBoxDraw = f.GetType().GetField("NewPictureBoxDraw", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+        pd.HenkanR(x, y, px, py)
+        Invoke(f, "Form8_MouseDown", f.PictureBox1, New MouseEventArgs(MouseButtons.Left, 1, CInt(px), CInt(py), 0))
+    End Sub
+
     <Fact>
-    Public Sub Form8RestoresTheSavedNorthLineWithButton5()
+    Public Sub Form8ResetStartsTheNorthLineAgain()
+        Drawing(Site)
+        Call New TextWork().GetMain()
+        Using d As New DialogDriver, f As New Form8 With {.HikagezuFlg = 1}
+            f.Show()
+            ClickAt(f, 5000, 12000)
+            f.Button3.PerformClick()
+            ClickAt(f, 5000, 12000)
+            ClickAt(f, 7000, 22000)
+            f.Button1.PerformClick()
+            Assert.Equal({5000.0, 12000, 7000, 22000}, Coords(Hairetsu.stNorth))
+            Assert.Equal({"引き続き用途境界線を入力しますか？"}, d.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Form8RestoresTheSavedNorthLineAndCheckPoints()
         Drawing(Site)
         Call New TextWork().GetMain()
         Using d As New DialogDriver, f As New Form8 With {.HikagezuFlg = 1}
@@ -155,6 +181,14 @@ Public Class AutoCADHikageTests
             Assert.Equal({5000.0, 12000, 7000, 22000}, Coords(Hairetsu.stNorth))
             Assert.Equal({"引き続き用途境界線を入力しますか？"}, d.Messages)
             Assert.Equal("用途境界線を示す2点をクリックし入力ボタンを押します。", f.Label1.Text)
+
+            ' Sixty saved check points (Button6): the file runs past 100 lines.
+            Dim xy() As Double = Enumerable.Range(1, 120).Select(Function(k) 1000.0 * k).ToArray()
+            Save(Hairetsu.sFilePathD10, {59.0}.Concat(xy).ToArray())
+            d.Messages.Clear()
+            f.Button6.PerformClick()
+            Assert.Equal({"指定点が再現されました。"}, d.Messages)
+            Assert.Equal(xy, Hairetsu.JdgPnt.SelectMany(Function(q) {q.ptX, q.ptY}))
         End Using
     End Sub
 
@@ -168,9 +202,19 @@ Public Class AutoCADHikageTests
             Assert.Equal({5000.0, 12000, 7000, 22000}, Coords(Hairetsu.stNorth))
             Assert.Equal({"form:Form4"}, d.Messages)
 
+            ' A cancelled pick (none left in the drawing): refused, and the saved line stays.
+            Hairetsu.stNorth = New Hairetsu.Line
+            d.OnForm(Of Form4)(Sub(f) f.Button1.PerformClick())
+            Call New TextWork().GetSinboku()
+            Assert.StartsWith("真北を特定できる線がありません。", d.Messages.Last())
+            Assert.Equal({"5000", "12000", "7000", "22000"}, IO.File.ReadAllLines(Hairetsu.sFilePathD7))
+            Application.DoEvents()
+
+            d.Messages.Clear()
+            d.OnForm(Of Form4)(Sub(f) f.Button2.PerformClick())
             IO.File.WriteAllText(Hairetsu.sFilePathD7, "")
             Call New TextWork().GetSinboku()
-            Assert.Equal({"form:Form4", "form:Form4", "真北データがありません。作業を中止します。"}, d.Messages)
+            Assert.Equal({"form:Form4", "真北データがありません。作業を中止します。"}, d.Messages)
         End Using
         Application.DoEvents()
     End Sub
