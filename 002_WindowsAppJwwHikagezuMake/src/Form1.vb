@@ -437,6 +437,7 @@ Public Class Form1
                     MessageBox.Show("追加できる上限を超えました。" & vbCrLf & "処理を中止します。", "エラー" _
                                              , MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Application.Exit()
+                    Exit Sub
                 End If
 
                 If Abs(X1 - XR) < SnpMgn And Abs(Y1 - YR) < SnpMgn Then
@@ -615,8 +616,8 @@ Public Class Form1
                 For Each item As String In sListPnt
                     ListBox1.Items.Add(item)
                 Next
-                OldPnt(PntCnt).ptX = X1Fx
-                OldPnt(PntCnt).ptY = Y1Fx
+                OldPnt(PntCnt2).ptX = X1Fx
+                OldPnt(PntCnt2).ptY = Y1Fx
 
                 PntCnt2 += 1
 
@@ -637,7 +638,7 @@ Public Class Form1
         Dim Hght As Single
 
         If iEdtVolNm = -1 Then
-            If ListBox1.SelectedItem <> Nothing And Val(TextBox1.Text) <> 0 Then
+            If ListBox1.SelectedItem <> Nothing And Val(TextBox1.Text) > 0 Then
                 i = ListBox1.SelectedIndex
                 Hght = Val(TextBox1.Text)
                 dHght(VlmCnt, i) = Hght
@@ -653,10 +654,13 @@ Public Class Form1
                 If Val(TextBox1.Text) = 0 Then
                     MessageBox.Show("高さを入力して下さい。", "注意")
                     Me.ActiveControl = TextBox1
+                ElseIf Val(TextBox1.Text) < 0 Then
+                    MessageBox.Show("正の数を入力して下さい。", "注意")
+                    Me.ActiveControl = TextBox1
                 End If
             End If
         Else
-            If ListBox1.SelectedItem <> Nothing And Val(TextBox1.Text) <> 0 Then
+            If ListBox1.SelectedItem <> Nothing And Val(TextBox1.Text) > 0 Then
                 i = ListBox1.SelectedIndex
                 Hght = Val(TextBox1.Text)
                 dHght(iEdtVolNm, i) = Hght
@@ -671,6 +675,9 @@ Public Class Form1
                 If ListBox1.SelectedItem = Nothing Then MessageBox.Show("リストを選択して下さい。", "注意")
                 If Val(TextBox1.Text) = 0 Then
                     MessageBox.Show("高さを入力して下さい。", "注意")
+                    Me.ActiveControl = TextBox1
+                ElseIf Val(TextBox1.Text) < 0 Then
+                    MessageBox.Show("正の数を入力して下さい。", "注意")
                     Me.ActiveControl = TextBox1
                 End If
             End If
@@ -1427,9 +1434,10 @@ Public Class Form1
                 ModelWork.RegionMake()
                 Label3.Text = "等時間図を作成中です。しばらくお待ちください。"
 
-                ' The equal-time calculation runs on the worker thread. The form closes in
-                ' RunWorkerCompleted, not here.
+                ' The equal-time calculation runs on the worker thread. The form takes no input
+                ' until it closes in RunWorkerCompleted, not here.
                 BackgroundWorker1.WorkerReportsProgress = True
+                Me.Enabled = False
                 BackgroundWorker1.RunWorkerAsync()
 
             End If
@@ -1458,6 +1466,9 @@ Public Class Form1
         N = CInt(sArrayD(1))    '2次元目の要素数（最大１００）
 
         PntCnt = 0
+        PntCnt2 = 0
+        iEdtVolNm = -1
+        ReDim OldPnt(UBound(OldPnt))
         NewPictureBoxDraw.PointMake(0, 0, -1)
         ListBox1.Items.Clear()
         ListBox2.Items.Clear()
@@ -1589,6 +1600,7 @@ Public Class Form1
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
         ProgressBar1.Value = 0
+        Me.Enabled = True
         Me.Close()
 
     End Sub

@@ -386,7 +386,7 @@ Module Module2
         For i = 0 To Cnt1
             If stVolPnt(i, 0).ptX = 0 Then Exit For
 
-            For j = 0 To Cnt2
+            For j = 0 To Cnt2 - 1
                 If stVolPnt(i, j).ptX = 0 Or stVolPnt(i, j + 1).ptX = 0 Then Exit For
                 LX1 = stVolPnt(i, j).ptX
                 LY1 = stVolPnt(i, j).ptY

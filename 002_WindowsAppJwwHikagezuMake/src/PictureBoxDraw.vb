@@ -294,6 +294,7 @@ Public Class PictureBoxDraw
 
             pn = New System.Drawing.Pen(Color.Black, 1)
             g.DrawLine(pn, JdgX1, JdgY1, JdgX2, JdgY2)
+            pn.Dispose()
 
         Next
         'ACADファイルの場合，境界線・真北線を描画
@@ -344,6 +345,8 @@ Public Class PictureBoxDraw
                 g.DrawLine(pn20, Xdt2, ydt2, Xdt3, Ydt3)
                 g.DrawLine(pn20, Xdt2, ydt2, Xdt4, Ydt4)
                 g.DrawString(sslLcDm, f1, Brushes.Red, CSng((Xdt1 + Xdt2) / 2), CSng((Ydt1 + ydt2) / 2))
+                pn20.Dispose()
+                f1.Dispose()
             End If
             '用途境界
             SttX = stYoutoBrdr.stPoint.ptX
@@ -376,6 +379,9 @@ Public Class PictureBoxDraw
                 sslYtDm = sstStrt
                 ' Label sits 7.5 pixels right of and 20 pixels above the point.
                 g.DrawString(sslYtDm, F3, Brushes.Green, CSng(X1 + 7.5), CSng(Y1 - 20))
+                pn3.Dispose()
+                pn4.Dispose()
+                F3.Dispose()
 
             End If
             If Not JdgPnt Is Nothing Then
@@ -398,6 +404,8 @@ Public Class PictureBoxDraw
                         g.DrawString(ssssHT99x, F5, Brushes.Blue, CSng(JdgX1 + 7.5), CSng(JdgY1 - 20))
                     End If
                 Next
+                pn5.Dispose()
+                F5.Dispose()
             End If
         End If
         '区画（点）
@@ -419,6 +427,8 @@ Public Class PictureBoxDraw
                     g.DrawEllipse(pn2, JdgX1 - (DrwMPsX1 / 2), JdgY1 - (DrwMPsX1 / 2), DrwMPsX1, DrwMPsX1)
                     g.DrawString(sssHT92x, F2, Brushes.Red, CSng(JdgX1 + 7.5), CSng(JdgY1 - 20))
                 Next
+                pn2.Dispose()
+                F2.Dispose()
             End If
 
         End If
@@ -464,9 +474,11 @@ Public Class PictureBoxDraw
                     If siClsdVol = 1 Then
                         Dim pn7 = New System.Drawing.Pen(Color.Blue, 2)
                         g.DrawLine(pn7, JdgX1, JdgY1, JdgX2, JdgY2)
+                        pn7.Dispose()
                     Else
                         Dim pn6 = New System.Drawing.Pen(Color.Red, 2)
                         g.DrawLine(pn6, JdgX1, JdgY1, JdgX2, JdgY2)
+                        pn6.Dispose()
                     End If
 
 
@@ -482,10 +494,12 @@ Public Class PictureBoxDraw
                 ' Label is offset 25 pixels left and 8 up from the point FocusPnt returns. ElcPnt
                 ' is in pixels, so no transform is applied.
                 g.DrawString(sltVolx, F2, Brushes.Blue, CSng(dX2 - 25), CSng(dY2 - 8))
+                F2.Dispose()
             End If
         Next
 
         g.Dispose()
+        If MyPictureBox.Image IsNot Nothing Then MyPictureBox.Image.Dispose()
         MyPictureBox.Image = canvas
     End Sub
     ''' <summary>
@@ -648,9 +662,12 @@ Public Class PictureBoxDraw
                         JdgY3 = ResY3
                         JdgX4 = ResX4
                         JdgY4 = ResY4
-                        ' A zero height at this vertex takes the figure's first-vertex height for
-                        ' its raised end. The previous vertex's raised end (JdgX3/JdgY3) gets no
-                        ' such substitution.
+                        ' A zero height at either vertex takes the figure's first-vertex height for
+                        ' its raised end.
+                        If dHght(i, j - 1) = 0 Then
+                            ResY3 = stCnfrmPnt(i, j - 1).ptY * -1 - (dHght(i, 0) * 1000 * prp)
+                            JdgY3 = ResY3
+                        End If
                         If dHght(i, j) = 0 Then
                             ResX4 = stCnfrmPnt(i, j).ptX
                             ResY4 = stCnfrmPnt(i, j).ptY * -1 - (dHght(i, 0) * 1000 * prp)
@@ -670,6 +687,7 @@ Public Class PictureBoxDraw
                         g.DrawLine(pn, JdgX1, JdgY1, JdgX2, JdgY2)
                         g.DrawLine(pn, JdgX3, JdgY3, JdgX4, JdgY4)
                         g.DrawLine(pn, JdgX2, JdgY2, JdgX4, JdgY4)
+                        pn.Dispose()
                     End If
 
                 Else
@@ -697,6 +715,7 @@ Public Class PictureBoxDraw
 
                         Dim pn As System.Drawing.Pen = New System.Drawing.Pen(Color.Black, 1)
                         g.DrawLine(pn, JdgX1, JdgY1, JdgX2, JdgY2)
+                        pn.Dispose()
 
                     End If
                 End If
@@ -705,6 +724,7 @@ Public Class PictureBoxDraw
         Next
 
         g.Dispose()
+        If MyPictureBox.Image IsNot Nothing Then MyPictureBox.Image.Dispose()
         MyPictureBox.Image = canvas
 
     End Sub

@@ -263,10 +263,12 @@ Public Class TextWork
         If j < 2 Then
             MessageBox.Show("真北が正しく入力されていません。" & vbCrLf & "描画を中止します。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Application.Exit()
+            Exit Sub
         ElseIf j = 3 Then
             If InptFlg = 1 Then
                 MessageBox.Show("用途境界線が正しく入力されていません。" & vbCrLf & "描画を中止します。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Application.Exit()
+                Exit Sub
             Else
                 For k = 0 To 1
                     sTemp1 = Hairetsu.sArrayJ(iHpLine + k)

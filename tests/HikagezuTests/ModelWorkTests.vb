@@ -61,6 +61,9 @@ Public Class ModelWorkTests
         WindowsAppJwwHikagezuMake.Hairetsu.bJikanHikage = True
         WindowsAppJwwHikagezuMake.Hairetsu.bLnTypeEach = True
         WindowsAppJwwHikagezuMake.Hairetsu.iLnTypeEach = {1, 2, 3, 4, 5, 6, 7, 8, 9}
+        ' the cube's row filled to its last column, as a volume that takes every column leaves it
+        ReDim Preserve WindowsAppJwwHikagezuMake.Hairetsu.stVolPnt(7, 4)
+        ReDim Preserve WindowsAppJwwHikagezuMake.Hairetsu.dHght(7, 4)
         Dim Mw As New WindowsAppJwwHikagezuMake.ModelWork With {.iSpHr = 2}
         Mw.AxnAnglMake(False)
         Mw.YoutKubnMake()
@@ -106,6 +109,20 @@ Public Class ModelWorkTests
         Mw.JikanHikageMake()
         Xunit.Assert.DoesNotContain(WindowsAppJwwHikagezuMake.Hairetsu.lnLst, Function(s) Math.Abs(s.stPoint.ptY - yN) < 1 And Math.Abs(s.enPoint.ptY - yN) < 1)
         Xunit.Assert.Contains(WindowsAppJwwHikagezuMake.Hairetsu.lnLst, Function(s) Math.Abs(s.stPoint.ptX - 20000) < 1 And Math.Abs(Math.Max(s.stPoint.ptY, s.enPoint.ptY) - yN) < 1)
+    End Sub
+
+    <Xunit.Fact>
+    Public Sub TextIn_RefusesABoundaryOfOnePoint()
+        Setup()
+        Dim Lines As List(Of String) = IO.File.ReadAllLines(WindowsAppJwwHikagezuMake.Hairetsu.sFilePathJ, Text.Encoding.Default).ToList()
+        Lines.Insert(Lines.IndexOf("#"), "hp3   5000 20000")
+        IO.File.WriteAllLines(WindowsAppJwwHikagezuMake.Hairetsu.sFilePathJ, Lines, Text.Encoding.Default)
+        Using d As New DialogDriver
+            Call New WindowsAppJwwHikagezuMake.TextWork().TextIn(1)
+            Xunit.Assert.Equal({"用途境界線が正しく入力されていません。" & vbCrLf & "描画を中止します。"}, d.Messages)
+        End Using
+        ' Application.Exit posted a quit message: take it off the queue before the next modal loop.
+        Application.DoEvents()
     End Sub
 
     <Xunit.Fact>
