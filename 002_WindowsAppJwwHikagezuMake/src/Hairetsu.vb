@@ -98,7 +98,7 @@ Public Module Hairetsu
     Public sFilePathJ3 As String = "jwc_temp.txt"
     Public sArrayJ() As String
 
-    '----- ここから追加：ModelWork が TextWork に渡す値 -----
+    'ModelWork が TextWork に渡す値
     ''' <summary>
     ''' One value per line of lnLst: the hour of the time-shadow diagram (8 for 8時) or the hours of
     ''' the equal-time contour it belongs to.
@@ -107,5 +107,4 @@ Public Module Hairetsu
     '図のラベル（"8時"、"2時間" など）とその位置(mm)
     Public sLblTxt() As String
     Public stLblPnt() As Point
-    '----- ここまで追加 -----
 End Module
