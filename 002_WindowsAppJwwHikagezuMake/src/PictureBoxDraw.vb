@@ -256,13 +256,12 @@ Public Class PictureBoxDraw
         Dim NmbrI, NmbrJ, NmbrM, NmbrN As Integer
         Dim SttX, SttY, EndX, EndY As Double
         Dim JdgX1, JdgY1, JdgX2, JdgY2 As Single
-        Dim ssHT92x As String = "No."
-        Dim ssHT99x As String = "指定点No."
-        Dim sslLcDm As String = " 真北線"
-        Dim sslYtDm As String = " 用途境界線"
+        Dim sJdgPntLbl As String = "指定点No."
+        Dim sNorthLbl As String = " 真北線"
+        Dim sYoutoBrdrLbl As String = " 用途境界線"
 
-        Dim DrwMPsX1, DrwMPsY1, DrwMPsXX, DrwMPsYY, DrwMPsXXX, DrwMPsYYY As Single
-        Dim sstStrt As String = "始点"
+        Dim DrwMPsX1, DrwMPsY1, DrwMPsXX, DrwMPsYY As Single
+        Dim sStrtLbl As String = "始点"
         Dim siClsdVol As Integer
 
         Dim dNorthA(5) As Double
@@ -310,8 +309,8 @@ Public Class PictureBoxDraw
             dArrow = MyCal.MakeArrow30B(SttX, SttY, EndX, EndY, dTT * SclI)
             ' dNorthA has six slots, so an arrow array longer than six throws. Slots 2 to 5 are
             ' the two head ends.
-            For Each CommonUnitValue In dArrow
-                dNorthA(NmbrM) = CommonUnitValue
+            For Each dVal As Double In dArrow
+                dNorthA(NmbrM) = dVal
                 NmbrM += 1
             Next
             DrwMPsX1 = dNorthA(2)
@@ -321,12 +320,12 @@ Public Class PictureBoxDraw
             ' And binds tighter than Or, so the line is skipped when either end lies at (0,0).
             If Not (SttX = 0 And SttY = 0 Or EndX = 0 And EndY = 0) Then  ' 両方（0,0）でない場合
                 Dim pn20 As System.Drawing.Pen = New System.Drawing.Pen(Color.Red, 2)
-                Dim Xdt1, Ydt1, Xdt2, ydt2, Xdt3, Ydt3, Xdt4, Ydt4 As Single
+                Dim Xdt1, Ydt1, Xdt2, Ydt2, Xdt3, Ydt3, Xdt4, Ydt4 As Single
                 Dim f1 = New Font("ＭＳ Ｐゴシック", dTT)
                 Xdt1 = SttX
                 Ydt1 = SttY
                 Xdt2 = EndX
-                ydt2 = EndY
+                Ydt2 = EndY
                 Xdt3 = DrwMPsX1
                 Ydt3 = DrwMPsY1
                 Xdt4 = DrwMPsXX
@@ -335,16 +334,16 @@ Public Class PictureBoxDraw
                 Xdt1 = Xdt1 / SclI - MvX
                 Ydt1 = Ydt1 / SclI - MvY
                 Xdt2 = Xdt2 / SclI - MvX
-                ydt2 = ydt2 / SclI - MvY
+                Ydt2 = Ydt2 / SclI - MvY
                 Xdt3 = Xdt3 / SclI - MvX
                 Ydt3 = Ydt3 / SclI - MvY
                 Xdt4 = Xdt4 / SclI - MvX
                 Ydt4 = Ydt4 / SclI - MvY
 
-                g.DrawLine(pn20, Xdt1, Ydt1, Xdt2, ydt2)
-                g.DrawLine(pn20, Xdt2, ydt2, Xdt3, Ydt3)
-                g.DrawLine(pn20, Xdt2, ydt2, Xdt4, Ydt4)
-                g.DrawString(sslLcDm, f1, Brushes.Red, CSng((Xdt1 + Xdt2) / 2), CSng((Ydt1 + ydt2) / 2))
+                g.DrawLine(pn20, Xdt1, Ydt1, Xdt2, Ydt2)
+                g.DrawLine(pn20, Xdt2, Ydt2, Xdt3, Ydt3)
+                g.DrawLine(pn20, Xdt2, Ydt2, Xdt4, Ydt4)
+                g.DrawString(sNorthLbl, f1, Brushes.Red, (Xdt1 + Xdt2) / 2, (Ydt1 + Ydt2) / 2)
                 pn20.Dispose()
                 f1.Dispose()
             End If
@@ -368,19 +367,17 @@ Public Class PictureBoxDraw
                 JdgY2 = JdgY2 / SclI - MvY
 
                 Dim pn3 = New System.Drawing.Pen(Color.Green, 2)
-                Dim pn4 = New Pen(Color.Green, 1)
                 Dim F3 = New Font("ＭＳ Ｐゴシック", dTT)
                 g.DrawLine(pn3, JdgX1, JdgY1, JdgX2, JdgY2)
-                g.DrawString(sslYtDm, F3, Brushes.Green, CSng((JdgX1 + JdgX2) / 2), CSng((JdgY1 + JdgY2) / 2))
+                g.DrawString(sYoutoBrdrLbl, F3, Brushes.Green, (JdgX1 + JdgX2) / 2, (JdgY1 + JdgY2) / 2)
 
                 X1 = JdgX1
                 Y1 = JdgY1
                 ' The label variable is reused to mark the start end of the border.
-                sslYtDm = sstStrt
+                sYoutoBrdrLbl = sStrtLbl
                 ' Label sits 7.5 pixels right of and 20 pixels above the point.
-                g.DrawString(sslYtDm, F3, Brushes.Green, CSng(X1 + 7.5), CSng(Y1 - 20))
+                g.DrawString(sYoutoBrdrLbl, F3, Brushes.Green, CSng(X1 + 7.5), CSng(Y1 - 20))
                 pn3.Dispose()
-                pn4.Dispose()
                 F3.Dispose()
 
             End If
@@ -399,9 +396,9 @@ Public Class PictureBoxDraw
                         ' The ellipse box is 10 pixels wide, so the circle is 10 across, centred
                         ' on the point.
                         DrwMPsX1 = 10
-                        Dim ssssHT99x = ssHT99x & (NmbrI + 1).ToString
+                        Dim sJdgPntNo = sJdgPntLbl & (NmbrI + 1).ToString
                         g.DrawEllipse(pn5, JdgX1 - (DrwMPsX1 / 2), JdgY1 - (DrwMPsX1 / 2), DrwMPsX1, DrwMPsX1)
-                        g.DrawString(ssssHT99x, F5, Brushes.Blue, CSng(JdgX1 + 7.5), CSng(JdgY1 - 20))
+                        g.DrawString(sJdgPntNo, F5, Brushes.Blue, CSng(JdgX1 + 7.5), CSng(JdgY1 - 20))
                     End If
                 Next
                 pn5.Dispose()
@@ -415,17 +412,14 @@ Public Class PictureBoxDraw
                 Dim pn2 = New System.Drawing.Pen(Color.Red, 1)
                 Dim F2 = New Font("ＭＳ Ｐゴシック", dTT)
                 For NmbrI = 0 To UBound(PntNm)  'ここで描画されます
-                    Dim Fdt1 As Single
-
-                    Dim Names As String = "No."
+                    Dim sPntLbl As String = "No."
                     ' No transform here: these points are already pixels.
                     JdgX1 = PntNm(NmbrI).ptX
                     JdgY1 = PntNm(NmbrI).ptY
                     DrwMPsX1 = 10     '半径
-                    Fdt1 = DrwMPsX1   '直径
-                    Dim sssHT92x = Names & (NmbrI + 1).ToString
+                    Dim sPntNo = sPntLbl & (NmbrI + 1).ToString
                     g.DrawEllipse(pn2, JdgX1 - (DrwMPsX1 / 2), JdgY1 - (DrwMPsX1 / 2), DrwMPsX1, DrwMPsX1)
-                    g.DrawString(sssHT92x, F2, Brushes.Red, CSng(JdgX1 + 7.5), CSng(JdgY1 - 20))
+                    g.DrawString(sPntNo, F2, Brushes.Red, CSng(JdgX1 + 7.5), CSng(JdgY1 - 20))
                 Next
                 pn2.Dispose()
                 F2.Dispose()
@@ -489,11 +483,11 @@ Public Class PictureBoxDraw
                 Dim dX2, dY2 As Double
                 dX2 = Module2.FocusPnt(ElcPnt).ptX
                 dY2 = Module2.FocusPnt(ElcPnt).ptY
-                Dim sltVolx = "Vol." & (NmbrI + 1).ToString
+                Dim sVolNo = "Vol." & (NmbrI + 1).ToString
                 Dim F2 = New Font("ＭＳ Ｐゴシック", dTT)
                 ' Label is offset 25 pixels left and 8 up from the point FocusPnt returns. ElcPnt
                 ' is in pixels, so no transform is applied.
-                g.DrawString(sltVolx, F2, Brushes.Blue, CSng(dX2 - 25), CSng(dY2 - 8))
+                g.DrawString(sVolNo, F2, Brushes.Blue, CSng(dX2 - 25), CSng(dY2 - 8))
                 F2.Dispose()
             End If
         Next
@@ -549,7 +543,7 @@ Public Class PictureBoxDraw
                 'X座標の最大，最小を算出
                 If Not (ResX1 = 0 And ResY1 = 0) Then
 
-                    Dim JdgX1, JdgY1, JdgZ1, JdgX2, JdgY2, JdgZ2 As Single
+                    Dim JdgX1, JdgY1, JdgZ1 As Single
                     JdgX1 = ResX1
                     JdgY1 = ResY1
                     JdgZ1 = ResZ1
@@ -571,12 +565,10 @@ Public Class PictureBoxDraw
         'インク座標系の中心点を求める
         Dim AvX = (XMx + XMn) / 2     '中心X
         Dim AvY = (YMx + YMn) / 2     '中心Y
-        Dim PctrDd_AX = (XMx - XMn)
-        Dim PctrDd_AY = (YMx - YMn)
         'ピクチャーボックスに適正な縮尺を求める
 
-        Dim XAllLength = PctrDd_AX / (PBX * 2) '最大縮尺X
-        Dim YAllLength = PctrDd_AY / (PBY * 2) '最大縮尺Y
+        Dim XAllLength = (XMx - XMn) / (PBX * 2) '最大縮尺X
+        Dim YAllLength = (YMx - YMn) / (PBY * 2) '最大縮尺Y
         If XAllLength > YAllLength Then
             SclI = XAllLength 'スケール設定
         Else
@@ -692,7 +684,7 @@ Public Class PictureBoxDraw
 
                 Else
                     '始点・終点の座標を取る 
-                    Dim ResX1, ResY1, ResX2, ResY2, ResX3, ResY3 As Double
+                    Dim ResX1, ResY1, ResX2, ResY2 As Double
                     ResX1 = stCnfrmPnt(i, j).ptX
                     ResY1 = stCnfrmPnt(i, j).ptY * -1
                     ResX2 = stCnfrmPnt(i, j).ptX
