@@ -781,8 +781,8 @@ Public Class Form1
 
                     NewPictureBoxDraw.LineWrite()
                     ListBox1.Items.Clear()
-                    For Each it1em As String In sListPnt
-                        ListBox1.Items.Add(it1em)
+                    For Each item As String In sListPnt
+                        ListBox1.Items.Add(item)
                     Next
 
                     OldPnt = ArrayDeleat(OldPnt, i)
@@ -1173,7 +1173,7 @@ Public Class Form1
         Dim Hei As Integer
 
         Dim XY(0 To 1) As Double
-        Dim theta As Double = Atan(1)       '角度
+        Dim theta As Double       '角度
         ' Preview: each corner is rotated by 30 degrees (in radians) through VctRotationW, then Y
         ' is scaled by 0.4. PositionMake2 and LineWrite2 receive 1 - 0.4 = 0.6.
         theta = MyCal.DegToRad(30)  'シアー変形　上30度

@@ -484,7 +484,7 @@ Module Module2
         Dim WorkCntA As Integer
 
 
-        Dim minhabA As Double
+        Dim AreaA As Double
         Dim AreaB As Double
 
         RightX = 1000
@@ -498,7 +498,7 @@ Module Module2
         ReDim ParaWork2(3)
 
 
-        minhabA = Math.Abs(AreaCal(stChckLine) / 1000000)
+        AreaA = Math.Abs(AreaCal(stChckLine) / 1000000)
 
         i = UBound(stChckLine) + 1
         ReDim CutLine1(i * 2 - 1)
@@ -706,7 +706,7 @@ Module Module2
 
         ' True only when the offset outline has a nonzero area smaller than the original, both
         ' unsigned and divided by 1,000,000.
-        If AreaB > 0 And minhabA > AreaB Then
+        If AreaB > 0 And AreaA > AreaB Then
             ChckLine = True
         Else
             ChckLine = False
