@@ -38,7 +38,6 @@ Public Class TextWork
     ''' </summary>
     Public Function LayerSep(ByVal sLayerScale As String) As String()
         Dim k As Integer, sp(15) As Integer, lp(15) As String
-        Dim siLyrNmLen As Integer = sLayerScale.Length
         k = 0
         ' Starting the search at index 2 skips the tag itself.
         sp(k) = sLayerScale.IndexOf(" ", 2)
@@ -104,9 +103,6 @@ Public Class TextWork
     ''' segments, in that order.
     ''' </summary>
     Public Sub TextIn(ByVal InptFlg As Integer)
-        Dim StrhsbrkLayerW(4) As Double
-        Dim StrhsbrkLayerH(3) As Double
-
         ' InptFlg 1=建物用途境界線入力 2=陰地図入力 3=新規作図
         Dim i As Integer, k As Integer, j As Integer, Prtn As Integer
         Dim sTemp1 As String, sTemp2 As String, sTemp3 As String
@@ -131,7 +127,7 @@ Public Class TextWork
 
         Dim iArrayMaxJ As Integer = UBound(Hairetsu.sArrayJ)
 
-        '１．plam.txtの初期設定の読込
+        '１．jwc_temp.txtの初期設定の読込
         For i = 0 To iArrayMaxJ
             sTemp1 = Hairetsu.sArrayJ(i)
             ' Only the last character is kept, so each setting is a single character. A later line
@@ -275,32 +271,32 @@ Public Class TextWork
                     ' X follows the last run of three spaces and Y follows the last single space.
                     ' For example, "hp1   12.5 30" gives X = 12.5 and Y = 30. A trailing space
                     ' would make Y read as 0.
-                    PntrCllctX = CInt(InStrRev(sTemp1, "   ")) + 3
-                    PntrCllctY = CInt(InStrRev(sTemp1, " "))
+                    PntrCllctX = InStrRev(sTemp1, "   ") + 3
+                    PntrCllctY = InStrRev(sTemp1, " ")
                     sTemp2 = Mid(sTemp1, PntrCllctX, PntrCllctY - PntrCllctX)
                     sTemp3 = Mid(sTemp1, PntrCllctY)
                     If k = 0 Then
-                        Hairetsu.stTrNnth.stPoint.ptX = CDbl(Val(sTemp2)) 'X0
-                        Hairetsu.stTrNnth.stPoint.ptY = CDbl(Val(sTemp3)) 'Y0
+                        Hairetsu.stTrNnth.stPoint.ptX = Val(sTemp2) 'X0
+                        Hairetsu.stTrNnth.stPoint.ptY = Val(sTemp3) 'Y0
                     Else
-                        Hairetsu.stTrNnth.enPoint.ptX = CDbl(Val(sTemp2)) 'X0
-                        Hairetsu.stTrNnth.enPoint.ptY = CDbl(Val(sTemp3)) 'Y0
+                        Hairetsu.stTrNnth.enPoint.ptX = Val(sTemp2) 'X0
+                        Hairetsu.stTrNnth.enPoint.ptY = Val(sTemp3) 'Y0
                     End If
                 Next
             End If
         Else
             For k = 0 To 1
                 sTemp1 = Hairetsu.sArrayJ(iHpLine + k)
-                PntrCllctX = CInt(InStrRev(sTemp1, "   ")) + 3
-                PntrCllctY = CInt(InStrRev(sTemp1, " "))
+                PntrCllctX = InStrRev(sTemp1, "   ") + 3
+                PntrCllctY = InStrRev(sTemp1, " ")
                 sTemp2 = Mid(sTemp1, PntrCllctX, PntrCllctY - PntrCllctX)
                 sTemp3 = Mid(sTemp1, PntrCllctY)
                 If k = 0 Then
-                    Hairetsu.stTrNnth.stPoint.ptX = CDbl(Val(sTemp2)) 'X0
-                    Hairetsu.stTrNnth.stPoint.ptY = CDbl(Val(sTemp3)) 'Y0
+                    Hairetsu.stTrNnth.stPoint.ptX = Val(sTemp2) 'X0
+                    Hairetsu.stTrNnth.stPoint.ptY = Val(sTemp3) 'Y0
                 Else
-                    Hairetsu.stTrNnth.enPoint.ptX = CDbl(Val(sTemp2)) 'X0
-                    Hairetsu.stTrNnth.enPoint.ptY = CDbl(Val(sTemp3)) 'Y0
+                    Hairetsu.stTrNnth.enPoint.ptX = Val(sTemp2) 'X0
+                    Hairetsu.stTrNnth.enPoint.ptY = Val(sTemp3) 'Y0
                 End If
             Next
         End If
@@ -321,28 +317,28 @@ Public Class TextWork
             If InptFlg = 1 Then
                 For k = 0 To 1
                     sTemp1 = Hairetsu.sArrayJ(iHpLine + k)
-                    PntrCllctX = CInt(InStrRev(sTemp1, "   ")) + 3
-                    PntrCllctY = CInt(InStrRev(sTemp1, " "))
+                    PntrCllctX = InStrRev(sTemp1, "   ") + 3
+                    PntrCllctY = InStrRev(sTemp1, " ")
                     sTemp2 = Mid(sTemp1, PntrCllctX, PntrCllctY - PntrCllctX)
                     sTemp3 = Mid(sTemp1, PntrCllctY)
                     If k = 0 Then
-                        Hairetsu.stYoutoBrdr.stPoint.ptX = CDbl(Val(sTemp2)) 'X0
-                        Hairetsu.stYoutoBrdr.stPoint.ptY = CDbl(Val(sTemp3)) 'Y0
+                        Hairetsu.stYoutoBrdr.stPoint.ptX = Val(sTemp2) 'X0
+                        Hairetsu.stYoutoBrdr.stPoint.ptY = Val(sTemp3) 'Y0
                     Else
-                        Hairetsu.stYoutoBrdr.enPoint.ptX = CDbl(Val(sTemp2)) 'X0
-                        Hairetsu.stYoutoBrdr.enPoint.ptY = CDbl(Val(sTemp3)) 'Y0
+                        Hairetsu.stYoutoBrdr.enPoint.ptX = Val(sTemp2) 'X0
+                        Hairetsu.stYoutoBrdr.enPoint.ptY = Val(sTemp3) 'Y0
                     End If
                 Next
             ElseIf InptFlg = 2 Then
                 sTemp1 = Hairetsu.sArrayJ(iHpLine)
-                PntrCllctX = CInt(InStrRev(sTemp1, "   ")) + 3
-                PntrCllctY = CInt(InStrRev(sTemp1, " "))
+                PntrCllctX = InStrRev(sTemp1, "   ") + 3
+                PntrCllctY = InStrRev(sTemp1, " ")
                 sTemp2 = Mid(sTemp1, PntrCllctX, PntrCllctY - PntrCllctX)
                 sTemp3 = Mid(sTemp1, PntrCllctY)
                 ' ReDim without Preserve discards any earlier check points.
                 ReDim Hairetsu.JdgPnt(0 To 0)
-                Hairetsu.JdgPnt(0).ptX = CDbl(Val(sTemp2)) 'X0
-                Hairetsu.JdgPnt(0).ptY = CDbl(Val(sTemp3)) 'Y0
+                Hairetsu.JdgPnt(0).ptX = Val(sTemp2) 'X0
+                Hairetsu.JdgPnt(0).ptY = Val(sTemp3) 'Y0
             End If
 
 
