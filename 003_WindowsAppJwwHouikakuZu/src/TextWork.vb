@@ -35,7 +35,7 @@ Public Class TextWork
         Dim iAdd3 As Integer
         Dim iSpace As Integer
         Dim dPi As Double = Math.Atan(1) * 4
-        Dim RdnH As Double
+        Dim dHour As Double
 
         'TXTﾃﾞｰﾀ読出し
         Hairetsu.sArrayJ = System.IO.File.ReadAllLines(Hairetsu.sFilePathJ,
@@ -179,12 +179,12 @@ Public Class TextWork
             For iRw = 0 To 16
                 ' iRw 0 to 16 maps to 8:00 through 16:00 in half-hour steps, with the odd rows
                 ' being the half hours. Example: iRw 5 gives 10.5, shown as "10:30".
-                RdnH = 8 + 0.5 * iRw
+                dHour = 8 + 0.5 * iRw
 
                 If iRw Mod 2 = 1 Then
-                    TXT = Math.Floor(RdnH).ToString + ":30"
+                    TXT = Math.Floor(dHour).ToString + ":30"
                 Else
-                    TXT = Math.Floor(RdnH).ToString + ":00"
+                    TXT = Math.Floor(dHour).ToString + ":00"
                 End If
                 dx = Hairetsu.stTableMag.CntnsPst(iRw, 0).ptX / Hairetsu.iScale            '内容の座標
                 dy = Hairetsu.stTableMag.CntnsPst(iRw, 0).ptY / Hairetsu.iScale
@@ -230,7 +230,7 @@ Public Class TextWork
                 ReDim Preserve Hairetsu.sArrayJ(ReadCount + 1)
 
                 '影長倍率
-                TXT = Format(Hairetsu.dShdwMag(iRw), "0.000").ToString
+                TXT = Format(Hairetsu.dShdwMag(iRw), "0.000")
                 dx = Hairetsu.stTableMag.CntnsPst(iRw, 3).ptX / Hairetsu.iScale            '内容の座標
                 dy = Hairetsu.stTableMag.CntnsPst(iRw, 3).ptY / Hairetsu.iScale
                 ReadCount = UBound(Hairetsu.sArrayJ)
@@ -261,14 +261,14 @@ Public Class TextWork
                     Hairetsu.dYmagN(iRw) = dXY(1) * Hairetsu.dShdwMag(iRw)
                 End If
 
-                TXT = Format(Hairetsu.dXmagN(iRw), "0.000").ToString
+                TXT = Format(Hairetsu.dXmagN(iRw), "0.000")
                 dx = Hairetsu.stTableMag.CntnsPst(iRw, 4).ptX / Hairetsu.iScale            '内容の座標
                 dy = Hairetsu.stTableMag.CntnsPst(iRw, 4).ptY / Hairetsu.iScale
                 ReadCount = UBound(Hairetsu.sArrayJ)
                 Hairetsu.sArrayJ(ReadCount) = "ch " & dx & " " & dy & " " & 1 & " " & 0 & " " & Chr(34) & TXT   'Xベクトル
                 ReDim Preserve Hairetsu.sArrayJ(ReadCount + 1)
 
-                TXT = Format(Hairetsu.dYmagN(iRw), "0.000").ToString
+                TXT = Format(Hairetsu.dYmagN(iRw), "0.000")
                 dx = Hairetsu.stTableMag.CntnsPst(iRw, 5).ptX / Hairetsu.iScale            '内容の座標
                 dy = Hairetsu.stTableMag.CntnsPst(iRw, 5).ptY / Hairetsu.iScale
                 ReadCount = UBound(Hairetsu.sArrayJ)
@@ -291,15 +291,14 @@ Public Class TextWork
             Hairetsu.sArrayJ(ReadCount) = "ch " & dx & " " & dy & " " & 0 & " " & 0 & " " & Chr(34) & TXT
             ReDim Preserve Hairetsu.sArrayJ(ReadCount + 1)
 
-            Dim SolarAblLength As String
             '高さ設定値と測定面の高さを表示
             dx = 0 + iAdd2
             ' The two subheadings sit 1.25 and 2.5 text heights below the end Y of the last row
             ' line, before scaling.
             dy = (Hairetsu.stTableLng.Rows(UBound(Hairetsu.stTableLng.Rows)).enPoint.ptY - Hairetsu.siTxtTypeH * 1.25) / Hairetsu.iScale
-            SolarAblLength = "高さ＝" + Format(Hairetsu.siSunShdBsLng, "0.000").ToString & "(m)　測定面高さ＝" + Format(Hairetsu.siHlPln, "0.0").ToString & "(m)"
+            TXT = "高さ＝" + Format(Hairetsu.siSunShdBsLng, "0.000") & "(m)　測定面高さ＝" + Format(Hairetsu.siHlPln, "0.0") & "(m)"
             ReadCount = UBound(Hairetsu.sArrayJ)
-            Hairetsu.sArrayJ(ReadCount) = "ch " & dx & " " & dy & " " & 0 & " " & 0 & " " & Chr(34) & SolarAblLength
+            Hairetsu.sArrayJ(ReadCount) = "ch " & dx & " " & dy & " " & 0 & " " & 0 & " " & Chr(34) & TXT
             ReDim Preserve Hairetsu.sArrayJ(ReadCount + 1)
 
             '計算高さを表示
@@ -308,9 +307,9 @@ Public Class TextWork
             ' Calculated height is the set height minus the measuring plane height, and each
             ' shadow length below is the magnification times it. Example: 10.000 and 4.0 give
             ' 6.000, and a magnification of 1.500 then gives 9.000.
-            SolarAblLength = "計算高さ=" + Format(Hairetsu.siSunShdBsLng - Hairetsu.siHlPln, "0.000").ToString & "(m)"
+            TXT = "計算高さ=" + Format(Hairetsu.siSunShdBsLng - Hairetsu.siHlPln, "0.000") & "(m)"
             ReadCount = UBound(Hairetsu.sArrayJ)
-            Hairetsu.sArrayJ(ReadCount) = "ch " & dx & " " & dy & " " & 0 & " " & 0 & " " & Chr(34) & SolarAblLength
+            Hairetsu.sArrayJ(ReadCount) = "ch " & dx & " " & dy & " " & 0 & " " & 0 & " " & Chr(34) & TXT
             ReDim Preserve Hairetsu.sArrayJ(ReadCount + 1)
 
             '罫線
@@ -359,12 +358,12 @@ Public Class TextWork
 
             'テーブルデータ登録
             For iRw = 0 To 16
-                RdnH = 8 + (0.5 * iRw)
+                dHour = 8 + (0.5 * iRw)
 
                 If iRw Mod 2 = 1 Then
-                    TXT = Math.Floor(RdnH).ToString + ":30"
+                    TXT = Math.Floor(dHour).ToString + ":30"
                 Else
-                    TXT = Math.Floor(RdnH).ToString + ":00"
+                    TXT = Math.Floor(dHour).ToString + ":00"
                 End If
                 dx = Hairetsu.stTableLng.CntnsPst(iRw, 0).ptX / Hairetsu.iScale            '内容の座標
                 dy = Hairetsu.stTableLng.CntnsPst(iRw, 0).ptY / Hairetsu.iScale
@@ -373,7 +372,7 @@ Public Class TextWork
                 ReDim Preserve Hairetsu.sArrayJ(ReadCount + 1)
 
                 '影長倍率
-                TXT = Format(Hairetsu.dShdwMag(iRw), "0.000").ToString
+                TXT = Format(Hairetsu.dShdwMag(iRw), "0.000")
                 dx = Hairetsu.stTableLng.CntnsPst(iRw, 1).ptX / Hairetsu.iScale            '測定面の座標
                 dy = Hairetsu.stTableLng.CntnsPst(iRw, 1).ptY / Hairetsu.iScale
                 ReadCount = UBound(Hairetsu.sArrayJ)
@@ -381,7 +380,7 @@ Public Class TextWork
                 ReDim Preserve Hairetsu.sArrayJ(ReadCount + 1)
 
                 '日影長さ
-                TXT = Format(Hairetsu.dShdwMag(iRw) * (Hairetsu.siSunShdBsLng - Hairetsu.siHlPln), "0.000").ToString
+                TXT = Format(Hairetsu.dShdwMag(iRw) * (Hairetsu.siSunShdBsLng - Hairetsu.siHlPln), "0.000")
                 dx = Hairetsu.stTableLng.CntnsPst(iRw, 2).ptX / Hairetsu.iScale            '測定面の座標
                 dy = Hairetsu.stTableLng.CntnsPst(iRw, 2).ptY / Hairetsu.iScale
                 ReadCount = UBound(Hairetsu.sArrayJ)
@@ -455,19 +454,19 @@ Public Class TextWork
                 ReDim Preserve Hairetsu.sArrayJ(ReadCount + 1)
 
                 '影倍率
-                TXT = Format(Hairetsu.dShdwMag(iRw), "0.000").ToString
+                TXT = Format(Hairetsu.dShdwMag(iRw), "0.000")
                 LpX = (ptX + enX) * 0.8
                 LpY = (ptY + enY) * 0.8
                 ReadCount = UBound(Hairetsu.sArrayJ)
                 Hairetsu.sArrayJ(ReadCount) = "ch " & LpX + iTbCnt & " " & LpY & " " & dx & " " & dy & " " & Chr(34) & TXT
                 ReDim Preserve Hairetsu.sArrayJ(ReadCount + 1)
 
-                RdnH = 8 + (0.5 * iRw)
+                dHour = 8 + (0.5 * iRw)
 
                 If iRw Mod 2 = 1 Then
-                    TXT = Math.Floor(RdnH).ToString + ":30"
+                    TXT = Math.Floor(dHour).ToString + ":30"
                 Else
-                    TXT = Math.Floor(RdnH).ToString + ":00"
+                    TXT = Math.Floor(dHour).ToString + ":00"
                 End If
                 LpX = (ptX + enX) * 1.025
                 LpY = (ptY + enY) * 1.025
@@ -603,16 +602,16 @@ Public Class TextWork
         Dim dy As Double
         Dim d(2) As Double
         Dim dXY(1) As Double
-        Dim iCunt As Integer
+        Dim iSpace As Integer
         Dim iArea As Integer
         Dim dPi As Double = Math.Atan(1) * 4
-        Dim RdnH As Double
+        Dim dHour As Double
         Dim iAdd As Integer
         Dim iAdd2 As Integer
         Dim iAdd3 As Integer
 
         'AutoCAD生成
-        Dim oColor As Object
+        Dim oLnType As Object
         Dim sAngle As Double
 
         ' Attaches to an AutoCAD instance that is already running; GetObject raises an error when
@@ -622,7 +621,7 @@ Public Class TextWork
         td = Hairetsu.sTextH * 25
         With oAutoCAD
             'Lineタイプ選択ｴﾗｰ回避("HIDDEN"ﾛｰﾄﾞ)
-            oColor = .ActiveDocument.ActiveLinetype
+            oLnType = .ActiveDocument.ActiveLinetype
             On Error Resume Next
             .ActiveDocument.ActiveLinetype = .ActiveDocument.Linetypes.Item("HIDDEN")
             If Err.Number <> 0 Then
@@ -634,7 +633,7 @@ Public Class TextWork
             ' Normal error handling is back on from here, so later AutoCAD failures raise instead
             ' of being skipped.
             On Error GoTo 0
-            .ActiveDocument.ActiveLinetype = oColor  'ｴﾗｰ発生時回避のために元に戻す
+            .ActiveDocument.ActiveLinetype = oLnType  'ｴﾗｰ発生時回避のために元に戻す
             ' GetPoint waits for the pick in AutoCAD. Everything drawn below is offset from the
             ' returned point.
             MessageBox.Show("AutoCAD上で配置基準点をクリックします。", "終了通知")
@@ -643,9 +642,9 @@ Public Class TextWork
 
         TagName = oAutoCAD.ActiveDocument.ModelSpace
         ' The gap between tables is three text heights, and iAdd is 1.15 times td, where td is 25
-        ' text heights. Example: sTextH 2.5 gives td 62.5, iCunt 8 (7.5 rounds to even) and iAdd
+        ' text heights. Example: sTextH 2.5 gives td 62.5, iSpace 8 (7.5 rounds to even) and iAdd
         ' 72.
-        iCunt = Math.Round(Hairetsu.sTextH * 3)
+        iSpace = Math.Round(Hairetsu.sTextH * 3)
         iAdd = Math.Round(td * 1.15)
         iAdd2 = 0
         iAdd3 = 0
@@ -738,11 +737,11 @@ Public Class TextWork
             ReDim Hairetsu.dXmagN(16)
             ReDim Hairetsu.dYmagN(16)
             For iRw = 0 To 16
-                RdnH = 8 + (0.5 * iRw)
+                dHour = 8 + (0.5 * iRw)
                 If iRw Mod 2 = 1 Then
-                    TXTS = Math.Floor(RdnH).ToString & ":30"
+                    TXTS = Math.Floor(dHour).ToString & ":30"
                 Else
-                    TXTS = Math.Floor(RdnH).ToString & ":00"
+                    TXTS = Math.Floor(dHour).ToString & ":00"
                 End If
                 x = Hairetsu.stTableMag.CntnsPst(iRw, 0).ptX            '内容の座標
                 y1 = Hairetsu.stTableMag.CntnsPst(iRw, 0).ptY
@@ -786,7 +785,7 @@ Public Class TextWork
                 TagName.AddText(TXTS, x2, Hairetsu.sTextH)        '太陽方位角
 
                 '影長倍率
-                TXTS = Format(Hairetsu.dShdwMag(iRw), "0.000").ToString
+                TXTS = Format(Hairetsu.dShdwMag(iRw), "0.000")
                 x = Hairetsu.stTableMag.CntnsPst(iRw, 3).ptX    '内容の座標
                 y1 = Hairetsu.stTableMag.CntnsPst(iRw, 3).ptY
                 x2(0) = x + txt1X
@@ -817,14 +816,14 @@ Public Class TextWork
                     Hairetsu.dYmagN(iRw) = dXY(1) * Hairetsu.dShdwMag(iRw)
                 End If
 
-                TXTS = Format(Hairetsu.dXmagN(iRw), "0.000").ToString
+                TXTS = Format(Hairetsu.dXmagN(iRw), "0.000")
                 x = Hairetsu.stTableMag.CntnsPst(iRw, 4).ptX    '内容の座標
                 y1 = Hairetsu.stTableMag.CntnsPst(iRw, 4).ptY
                 x2(0) = x + txt1X
                 x2(1) = y1 + txt1Y
                 TagName.AddText(TXTS, x2, Hairetsu.sTextH)         'Xベクトル
 
-                TXTS = Format(Hairetsu.dYmagN(iRw), "0.000").ToString
+                TXTS = Format(Hairetsu.dYmagN(iRw), "0.000")
                 x = Hairetsu.stTableMag.CntnsPst(iRw, 5).ptX    '内容の座標
                 y1 = Hairetsu.stTableMag.CntnsPst(iRw, 5).ptY
                 x2(0) = x + txt1X
@@ -832,7 +831,7 @@ Public Class TextWork
                 TagName.AddText(TXTS, x2, Hairetsu.sTextH)        'Yベクトル
             Next iRw
 
-            iAdd2 = Math.Round(Hairetsu.stTableMag.Columns(6).stPoint.ptX + iCunt)
+            iAdd2 = Math.Round(Hairetsu.stTableMag.Columns(6).stPoint.ptX + iSpace)
         End If
 
         '影長さ表
@@ -847,12 +846,12 @@ Public Class TextWork
             'タイトル下
             x2(0) = txt1X + iAdd2
             x2(1) = txt1Y + Hairetsu.stTableLng.Rows(UBound(Hairetsu.stTableLng.Rows)).enPoint.ptY - (Hairetsu.sTextH * 1.5)
-            TXTS = "高さ＝" + Format(Hairetsu.siSunShdBsLng, "0.000").ToString & "(m)　測定面高さ＝" + Format(Hairetsu.siHlPln, "0.0").ToString & "(m)"
+            TXTS = "高さ＝" + Format(Hairetsu.siSunShdBsLng, "0.000") & "(m)　測定面高さ＝" + Format(Hairetsu.siHlPln, "0.0") & "(m)"
             TagName.AddText(TXTS, x2, Hairetsu.sTextH)
 
             x2(0) = txt1X + iAdd2
             x2(1) = txt1Y + Hairetsu.stTableLng.Rows(UBound(Hairetsu.stTableLng.Rows)).enPoint.ptY - (Hairetsu.sTextH * 3.15)
-            TXTS = "計算高さ=" + Format(Hairetsu.siSunShdBsLng - Hairetsu.siHlPln, "0.000").ToString & "(m)"
+            TXTS = "計算高さ=" + Format(Hairetsu.siSunShdBsLng - Hairetsu.siHlPln, "0.000") & "(m)"
             TagName.AddText(TXTS, x2, Hairetsu.sTextH)
 
             '罫線
@@ -908,11 +907,11 @@ Public Class TextWork
 
             'テーブルデータ登録
             For iRw = 0 To 16
-                RdnH = 8 + (0.5 * iRw)
+                dHour = 8 + (0.5 * iRw)
                 If iRw Mod 2 = 1 Then
-                    TXTS = Math.Floor(RdnH).ToString & ":30"
+                    TXTS = Math.Floor(dHour).ToString & ":30"
                 Else
-                    TXTS = Math.Floor(RdnH).ToString & ":00"
+                    TXTS = Math.Floor(dHour).ToString & ":00"
                 End If
 
                 ' This cell adds the picked point and offset into x and y1 directly, unlike the
@@ -922,7 +921,7 @@ Public Class TextWork
                 x2(0) = x : x2(1) = y1 : TagName.AddText(TXTS, x2, Hairetsu.sTextH) '時刻の座標
 
                 '影長倍率
-                TXTS = Format(Hairetsu.dShdwMag(iRw), "0.000").ToString
+                TXTS = Format(Hairetsu.dShdwMag(iRw), "0.000")
                 x = Hairetsu.stTableLng.CntnsPst(iRw, 1).ptX    '内容の座標
                 y1 = Hairetsu.stTableLng.CntnsPst(iRw, 1).ptY
                 x2(0) = x + txt1X + iAdd2
@@ -930,7 +929,7 @@ Public Class TextWork
                 TagName.AddText(TXTS, x2, Hairetsu.sTextH)         '影長倍率
 
                 '日影長さ
-                TXTS = Format(Hairetsu.dShdwMag(iRw) * (Hairetsu.siSunShdBsLng - Hairetsu.siHlPln), "0.000").ToString
+                TXTS = Format(Hairetsu.dShdwMag(iRw) * (Hairetsu.siSunShdBsLng - Hairetsu.siHlPln), "0.000")
                 x = Hairetsu.stTableLng.CntnsPst(iRw, 2).ptX    '内容の座標
                 y1 = Hairetsu.stTableLng.CntnsPst(iRw, 2).ptY
                 x2(0) = x + txt1X + iAdd2
@@ -938,7 +937,7 @@ Public Class TextWork
                 TagName.AddText(TXTS, x2, Hairetsu.sTextH)         '日影長さ
             Next iRw
 
-            iAdd3 = Math.Round(Hairetsu.stTableLng.Columns(3).stPoint.ptX + iCunt)
+            iAdd3 = Math.Round(Hairetsu.stTableLng.Columns(3).stPoint.ptX + iSpace)
         End If
 
         ' Diagram offset is both table widths plus iAdd; a table that is switched off adds 0.
@@ -1008,16 +1007,16 @@ Public Class TextWork
                 TagName.AddText(TXTS, x2, Hairetsu.sTextH).Rotate(x2, sAngle)
 
                 '影倍率
-                TXTS = Format(Hairetsu.dShdwMag(iRw), "0.000").ToString
+                TXTS = Format(Hairetsu.dShdwMag(iRw), "0.000")
                 x2(0) = (x + x2x) * 0.8 + txt1X + iArea
                 x2(1) = (y1 + y2) * 0.8 + txt1Y
                 TagName.AddText(TXTS, x2, Hairetsu.sTextH).Rotate(x2, sAngle)
 
-                RdnH = 8 + (0.5 * iRw)
+                dHour = 8 + (0.5 * iRw)
                 If iRw Mod 2 = 1 Then
-                    TXTS = Math.Floor(RdnH).ToString & ":30"
+                    TXTS = Math.Floor(dHour).ToString & ":30"
                 Else
-                    TXTS = Math.Floor(RdnH).ToString & ":00"
+                    TXTS = Math.Floor(dHour).ToString & ":00"
                 End If
                 x2(0) = (x + x2x) * 1.025 + txt1X + iArea
                 x2(1) = (y1 + y2) * 1.025 + txt1Y
@@ -1211,7 +1210,7 @@ Public Class TextWork
 
             'オートキャドの線の種類復旧
             With oAutoCAD
-                .ActiveDocument.ActiveLinetype = oColor
+                .ActiveDocument.ActiveLinetype = oLnType
             End With
         End If
 
