@@ -202,10 +202,8 @@ Public Class Form1
         Button3.Enabled = False
         Button4.Enabled = False
 
-        Dim itemB1UserFncCmd As Integer
-
         'ダイアログをモード表示　　　*ShowDialogを使う
-        itemB1UserFncCmd = frmDialog3.ShowDialog()
+        frmDialog3.ShowDialog()
 
         ' BtnFlg 1 reads from AutoCAD, 2 cancels, and 3 reloads saved line data.
         If frmDialog3.BtnFlg = 1 Then
@@ -328,10 +326,8 @@ Public Class Form1
             Button3.Enabled = False
             Button4.Enabled = False
 
-            Dim itemB1UserFncCmd As Integer
-
             'ダイアログをモード表示　　　*ShowDialogを使う
-            itemB1UserFncCmd = frmDialog3.ShowDialog()
+            frmDialog3.ShowDialog()
 
             If frmDialog3.BtnFlg = 1 Then
                 frmDialog9.Show()

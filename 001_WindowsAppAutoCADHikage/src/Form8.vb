@@ -28,12 +28,12 @@ Public Class Form8
     ''' <summary>
     ''' Shows the pointer position in drawing coordinates, as whole numbers.
     ''' </summary>
-    Private Sub Form1_MouseMoved(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
+    Private Sub Form8_MouseMoved(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         Dim X0 As Double = e.Location.X
         Dim Y0 As Double = e.Location.Y
         Dim WX As Integer, WY As Integer
         NewPictureBoxDraw.Henkan(X0, Y0, WX, WY)
-        Label2.Text = "X：" & CStr(WX) & " , " & "Y：" & CStr(WY)
+        Label2.Text = "X：" & WX & " , " & "Y：" & WY
     End Sub
 
     '初期処理
@@ -77,9 +77,8 @@ Public Class Form8
         NewPictureBoxDraw.Henkan(X0, Y0, WX, WY)
         ' Upper bound, so the vertex loops include the last element.
         Dim Num As Integer = UBound(stPolyline)
-        Dim Flgs As New Integer
+        Dim Flgs As Integer
         Flgs = 0
-        Dim X As Double, Y As Double
         Dim XF As Double, YF As Double
         Dim x0F As Double, y0F As Double
         Dim i As Integer

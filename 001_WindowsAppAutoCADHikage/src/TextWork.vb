@@ -4,18 +4,13 @@ Public Class TextWork
     Public Sub GetMain()
 
         Dim lngSelCount As Integer
-        Dim i, j, k, h, m As Integer
-        Dim result() = New Object(0) {}
-        Dim varStartPt() = New Object(0) {}
-        Dim stPt = New Double(2) {}
-        Dim enPt = New Double(2) {}
+        Dim i, j, k, m As Integer
         Dim intPoint As Integer
         Dim colPoint As Integer   '座標の数
 
 
         Dim rnd As New Random()
-        Dim r As Integer = rnd.Next(1, 10001)
-        Dim rr As String = r.ToString()
+        Dim rr As String = rnd.Next(1, 10001).ToString()
         Dim acadApp As AutoCAD.AcadApplication = GetObject(, "AutoCAD.Application")
         acadApp.Visible = True
         ' Add fails if the document already holds a selection set of this name; the random number
@@ -127,13 +122,8 @@ Public Class TextWork
 
     Public Sub GetSinboku()
         Dim acadApp As AutoCAD.AcadApplication = Nothing
-        Dim result() = New Object(0) {}
-        Dim varStartPt() = New Object(0) {}
         Dim stPt = New Double(2) {}
         Dim enPt = New Double(2) {}
-        Dim rnd As New Random()
-        Dim r As Integer = rnd.Next(1, 10001)
-        Dim rr As String = r.ToString()
         Dim frmObj7 As New Form7
         acadApp = GetObject(, "AutoCAD.Application")
         acadApp.Visible = True
