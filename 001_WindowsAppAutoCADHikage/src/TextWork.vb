@@ -10,12 +10,12 @@ Public Class TextWork
 
 
         Dim rnd As New Random()
-        Dim rr As String = rnd.Next(1, 10001).ToString()
+        Dim SelName As String = rnd.Next(1, 10001).ToString()
         Dim acadApp As AutoCAD.AcadApplication = GetObject(, "AutoCAD.Application")
         acadApp.Visible = True
         ' Add fails if the document already holds a selection set of this name; the random number
         ' from 1 to 10000 makes a clash unlikely, not impossible.
-        Dim SelGet As AutoCAD.AcadSelectionSet = acadApp.ActiveDocument.ModelSpace.Document.SelectionSets.Add(rr)
+        Dim SelGet As AutoCAD.AcadSelectionSet = acadApp.ActiveDocument.ModelSpace.Document.SelectionSets.Add(SelName)
         SelGet.SelectOnScreen()
         ' lngSelCount ends as the last index, not the count: one line gives 0, nothing usable
         ' gives -1.

@@ -182,12 +182,12 @@ Public Class PictureBoxDraw
         'スケールを変更することでPiC上の表示を見た目ズームイン、ズームアウト機能を作成
         Dim ResX1 As Single
         Dim ResY1 As Single
-        Dim DstI = SclI  'スケールの設定
+        Dim InSclI = SclI  'スケールの設定
         Dim InMvX1 = MvX 'X平行移動量の設定
         Dim InMvY1 = MvY 'Y平行移動量の設定
         ' Mag above 1 means more units per pixel and zooms out. Example: 100 * 0.8 = 80 draws 1.25
         ' times larger. Mag 0 makes SclI zero and the shifts infinite.
-        SclI = DstI * Mag           '新しいスケール設定（20.25/100）
+        SclI = InSclI * Mag           '新しいスケール設定（20.25/100）
         '設定スケールに適した状態にピクチャーボックスの表示移動を再設定
         MvX = AvX / SclI - PBX
         MvY = AvY / SclI - PBY
@@ -198,8 +198,8 @@ Public Class PictureBoxDraw
                 If Not (PntNm(i).ptX = 0 And PntNm(i).ptY = 0) Then
                     ' Back to negated CAD units using the old scale and shift, then forward with
                     ' the new ones.
-                    ResX1 = (PntNm(i).ptX + InMvX1) * DstI
-                    ResY1 = (PntNm(i).ptY + InMvY1) * DstI
+                    ResX1 = (PntNm(i).ptX + InMvX1) * InSclI
+                    ResY1 = (PntNm(i).ptY + InMvY1) * InSclI
                     PntNm(i).ptX = ResX1 / SclI - MvX
                     PntNm(i).ptY = ResY1 / SclI - MvY
                 End If
