@@ -1170,7 +1170,7 @@ Public Class Form1
 
         Dim X As Double
         Dim Y As Double
-        Dim Hei As Integer
+        Dim k As Integer
 
         Dim XY(0 To 1) As Double
         Dim theta As Double       '角度
@@ -1278,11 +1278,11 @@ Public Class Form1
                 r = r + 2
 
                 '形状確認のシアー計算
-                Hei = 0
+                k = 0
 
                 For Each item As Double In MyCal.VctRotationW(X, Y, theta)
-                    XY(Hei) = item
-                    Hei = Hei + 1
+                    XY(k) = item
+                    k = k + 1
                 Next
 
                 stCnfrmPnt(i, j).ptX = XY(0)
